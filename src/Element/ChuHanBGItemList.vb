@@ -1,0 +1,48 @@
+Namespace Element
+''' <summary>
+''' Layout: ID, 32-character name, then 201 integers (804 bytes), all held in UnknownIntegers.
+''' </summary>
+Class ChuHanBGItemList : Inherits Common.Element
+    Sub New(ByRef ElementFile As ElementFile)
+        MyBase.New(ElementFile)
+
+        Me._ListType = Common.ListType.ChuHanBGItemList
+    End Sub
+    Friend Overrides Function Clone() As Common.Element
+        Dim MyClone = New ChuHanBGItemList(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
+        MyClone.UnknownIntegers = Me.UnknownIntegers
+        Me.ElementList.Add(MyClone)
+
+        Return MyClone
+    End Function
+    Friend Overrides Function CanDelete() As Boolean
+        Return True
+    End Function
+    Friend Overrides Sub Import()
+    End Sub
+    Friend Overrides Sub Export()
+    End Sub
+
+    Friend Overrides Sub Read()
+        Dim BR = Me.ElementFile.BinaryReader
+
+        Me.ID = BR.ReadInt32
+        Me.Name = New String(BR.ReadChars(32))
+
+        For a = 1 To 201
+            Me.UnknownIntegers.Add(BR.ReadInt32)
+        Next
+    End Sub
+    Friend Overrides Sub Write()
+        Dim BW = Me.ElementFile.BinaryWriter
+        Me._position = BW.BaseStream.Position
+
+        BW.Write(Me.ID)
+        Common.WriteString(BW, 32, Me.Name)
+        ' Uses the same count and order as Read, so the list must hold at least 201 values.
+        For a = 1 To 201
+            BW.Write(Me.UnknownIntegers.Item(a - 1))
+        Next
+    End Sub
+End Class
+End Namespace
