@@ -1,7 +1,7 @@
 Imports System.Net
 Imports System.Text
 
-Module Common
+Public Module Common
     'Checks the Value parameter if the specified Mask is ON (1) or OFF (0)
     Function CheckBitMask(ByRef Value As Integer, ByVal Mask As Integer) As Boolean
         Return (Value And Mask) > 0
@@ -123,4 +123,220 @@ Module Common
             .ShowDialog()
         End With
     End Sub
+    ''' <summary>
+    ''' The lists of an elements file in file order; ElementFile.GetList(n) is list n.
+    ''' </summary>
+    Public Enum ListType As Integer
+        AddedAttribute = 1
+        EquipmentType = 2
+        EquipmentSubtype = 3
+        Equipment = 4
+        RemedyType = 5
+        RemedySubtype = 6
+        Remedy = 7
+        MaterialType = 8
+        MaterialSubtype = 9
+        Material = 10
+        AuxilaryRefineItem = 11
+        UnknownList1 = 12
+        UnknownList2 = 13
+        TeleportItem = 14
+        DeathProtector = 15
+        PortalCharm = 16
+        UnknownList3 = 17
+        TaskBagItem = 18
+        ItemDropTableType = 19
+        ItemDropTable = 20
+        MonsterType = 21
+        Monster = 22
+        DreamItem = 23
+        NPCDialog = 24
+        Shop = 25
+        UnknownList4 = 26
+        TaskEndMap = 27
+        TaskStartMap = 28
+        UnknownList5 = 29
+        UnknownList6 = 30
+        Skylord = 31
+        UnknownList7 = 32
+        Stash = 33
+        NPCType = 34
+        NPC = 35
+        CraftType = 36
+        CraftSubtype = 37
+        Crafting = 38
+        UnknownList8 = 39
+        TierFactionStats = 40
+        Adjustments = 41
+        SocialCenter = 42
+        TaskActivatingItem = 43
+        NormalItem = 44
+        MineType = 45
+        Mine = 46
+        UnknownList11 = 47
+        UnknownList12 = 48
+        Firework = 49
+        LevelCurve = 50
+        UnknownList13 = 51
+        UnknownList14 = 52
+        ResetService = 53
+        RefineTalisman = 54
+        ImbueTalisman = 55
+        UnknownList15 = 56
+        CraftRecipeType = 57
+        CraftRecipeSubtype = 58
+        CraftRecipe = 59
+        EquipmentSet = 60
+        DoubleExpItem = 61
+        SpecialStatusItem = 62
+        UnknownList16 = 63
+        UnknownList17 = 64
+        UnknownList18 = 65
+        BuffItem = 66
+        Mount = 67
+        CoupleTeleportItem = 68
+        Lottery = 69
+        UnknownList19 = 70
+        TitleAttribute = 71
+        SpecialDefinition = 72
+        UnknownList20 = 73
+        Esper = 74
+        EsperCatalyst = 75
+        EsperMedium = 76
+        EsperEnergy = 77
+        ChatSmiley = 78
+        TomeSkillPointTable = 79
+        SkillPointTable = 80
+        UnknownList21 = 81
+        SiegeAssetAttribute = 82
+        SiegeArcherSummon = 83
+        SiegeAssistantSummon = 84
+        Pet = 85
+        PetRemedy = 86
+        UnknownPetRelated = 87
+        PetGear = 88
+        PetRemedyBattery = 89
+        PetTraining = 90
+        AuxilaryPetTraining = 91
+        AscensionSkillsTable = 92
+        AscensionStatsTable = 93
+        UnknownList22 = 94
+        UnknownList23 = 95
+        Exchange = 96
+        MessageScroll = 97
+        GearSeal = 98
+        NPCCrafting = 99
+        ChuHanBGItem = 100
+        ChuHanBGItemList = 101
+        ChuHanBGRank = 102
+        ChuHanBGRelated1 = 103
+        ChuHanBGRelated2 = 104
+        ChuHanBGRelated3 = 105
+        ItemPack = 106
+        VIPCard = 107
+        UnknownList24 = 108
+        TransformGem = 109
+        TransformGemTraining = 110
+        TransformGem2 = 111
+        UnknownList25 = 112
+        UnknownList26 = 113
+        UnknownList27 = 114
+        UnknownList28 = 115
+        Astrolabe = 116
+        AstrolabeRecharger = 117
+        UnknownList29 = 118
+        UnknownList30 = 119
+        YuanCrystal = 120
+        UnknownList31 = 121
+        UnknownList32 = 122
+        UnknownList33 = 123
+    End Enum
+
+    Public Enum YesNo As Integer
+        No = 0
+        Yes = 1
+    End Enum
+
+    <Flags()> Public Enum TradeBehavior As Integer
+        Unknown1 = &H1
+        Unknown2 = &H2
+        Unknown4 = &H4
+        Unknown8 = &H8
+        Unknown10 = &H10
+        Unknown20 = &H20
+        Unknown40 = &H40
+        Unknown80 = &H80
+        Unknown100 = &H100
+        Unknown200 = &H200
+        Unknown400 = &H400
+        Unknown800 = &H800
+        Unknown1000 = &H1000
+        Unknown2000 = &H2000
+        Unknown4000 = &H4000
+        Unknown8000 = &H8000
+    End Enum
+
+    <Flags()> Public Enum GearSlotType As Integer
+        Unknown1 = &H1
+        Unknown2 = &H2
+        Unknown4 = &H4
+        Unknown8 = &H8
+        Unknown10 = &H10
+        Unknown20 = &H20
+        Unknown40 = &H40
+        Unknown80 = &H80
+        Unknown100 = &H100
+        Unknown200 = &H200
+        Unknown400 = &H400
+        Unknown800 = &H800
+        Unknown1000 = &H1000
+        Unknown2000 = &H2000
+        Unknown4000 = &H4000
+        Unknown8000 = &H8000
+    End Enum
+
+    <Flags()> Public Enum Factions As Integer
+        Unknown1 = &H1
+        Unknown2 = &H2
+        Unknown4 = &H4
+        Unknown8 = &H8
+        Unknown10 = &H10
+        Unknown20 = &H20
+        Unknown40 = &H40
+        Unknown80 = &H80
+        Unknown100 = &H100
+        Unknown200 = &H200
+        Unknown400 = &H400
+        Unknown800 = &H800
+        Unknown1000 = &H1000
+        Unknown2000 = &H2000
+        Unknown4000 = &H4000
+        Unknown8000 = &H8000
+    End Enum
+
+    <Flags()> Public Enum Sides As Integer
+        Unknown1 = &H1
+        Unknown2 = &H2
+        Unknown4 = &H4
+        Unknown8 = &H8
+        Unknown10 = &H10
+        Unknown20 = &H20
+        Unknown40 = &H40
+        Unknown80 = &H80
+        Unknown100 = &H100
+        Unknown200 = &H200
+        Unknown400 = &H400
+        Unknown800 = &H800
+        Unknown1000 = &H1000
+        Unknown2000 = &H2000
+        Unknown4000 = &H4000
+        Unknown8000 = &H8000
+    End Enum
+
+    Public Enum Race As Integer
+        Unknown0 = 0
+        Unknown1 = 1
+        Unknown2 = 2
+        Unknown3 = 3
+    End Enum
 End Module

@@ -123,8 +123,8 @@ Public Class NPCGenFile
             resource.Write(bw)
         Next
         ' Write Dynamics
-        For Each dynamic In Dynamics
-            dynamic.Write(bw)
+        For Each dynamicEntry In Dynamics
+            dynamicEntry.Write(bw)
         Next
         ' Write Triggers
         For Each Trigger In Triggers

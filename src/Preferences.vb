@@ -37,7 +37,7 @@ Public Class Preferences
         EnableGlobalElements = br.ReadBoolean
         GlobalElementsFilename = br.ReadString
         CheckUpdates = br.ReadBoolean
-        If Version > 1 Then
+        If Version >= 1 Then
             CheckUpdatesUseProxy = br.ReadBoolean
         End If
         br.Close()

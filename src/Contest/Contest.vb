@@ -12,7 +12,7 @@ Public Class Question
         _CorrectAnswer = br.ReadByte()
         Dim length As Integer = br.ReadInt32()
         ' Length counts characters, not bytes; their byte size follows the reader's encoding.
-        QuestionText = New String(br.ReadChars(length))
+        Text = New String(br.ReadChars(length))
         Dim size As Integer = br.ReadInt32()
 
         For i = 1 To size
@@ -36,7 +36,7 @@ Public Class Question
         Next
     End Sub
 
-    Property QuestionText As String
+    Property Text As String
         Get
             Return _Question
         End Get
@@ -72,7 +72,7 @@ Public Class Answer
 
     Sub New(ByRef br As IO.BinaryReader)
         Dim length As Integer = br.ReadInt32()
-        AnswerText = New String(br.ReadChars(length))
+        Text = New String(br.ReadChars(length))
     End Sub
 
     Sub New()
@@ -84,7 +84,7 @@ Public Class Answer
         bw.Write(_Answer.ToCharArray(), 0, _Answer.Length)
     End Sub
 
-    Property AnswerText As String
+    Property Text As String
         Get
             Return _Answer
         End Get

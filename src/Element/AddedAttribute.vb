@@ -68,7 +68,7 @@ Class AddedAttribute
     ''' 3.
     ''' </summary>
     Friend Overrides Sub Read()
-        With ElementFile.BinaryReader()
+        With ElementFile.BinaryReader
             ID = .ReadInt32()
             Name = New String(.ReadChars(32))
             ' The backing field is set directly so the Type setter does not clear values. It must

@@ -12,7 +12,7 @@ Class ChuHanBGItem : Inherits ElementItem
     ''' <summary>
     ''' Every field Read fills is listed here, so nothing else needs copying for the clone.
     ''' </summary>
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New ChuHanBGItem(Me.ElementFile) With {
             .ID = Me.ID, .Name = Me.Name, .DropPathID = Me.DropPathID, .IconPathID = Me.IconPathID,
             .SellPrice = Me.SellPrice, .BuyPrice = Me.BuyPrice, .StackAmount = Me.StackAmount, .TradeBehavior = Me.TradeBehavior}

@@ -2,13 +2,13 @@ Namespace Element
 ''' <summary>
 ''' Layout: ID, 32-character name, then 201 integers (804 bytes), all held in UnknownIntegers.
 ''' </summary>
-Class ChuHanBGItemList : Inherits Common.Element
+Class ChuHanBGItemList : Inherits Element
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
         Me._ListType = Common.ListType.ChuHanBGItemList
     End Sub
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New ChuHanBGItemList(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
         MyClone.UnknownIntegers = Me.UnknownIntegers
         Me.ElementList.Add(MyClone)

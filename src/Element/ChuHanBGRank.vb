@@ -5,13 +5,13 @@ Namespace Element
 ''' Layout: ID, name, two integers, then 10 ranks, each holding points, an ID and a 16-character
 ''' title.
 ''' </summary>
-Class ChuHanBGRank : Inherits Common.Element
+Class ChuHanBGRank : Inherits Element
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
         Me._ListType = Common.ListType.ChuHanBGRank
     End Sub
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         ' This list cannot be cloned. The user is told so, Nothing is returned and no element is
         ' added to the list.
         MsgBox("You cannot clone this item.")

@@ -2,13 +2,13 @@ Namespace Element
 ''' <summary>
 ''' Layout: ID, name, one integer, then 100 pairs of an integer and a float.
 ''' </summary>
-Class ChuHanBGRelated1 : Inherits Common.Element
+Class ChuHanBGRelated1 : Inherits Element
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
         Me._ListType = Common.ListType.ChuHanBGRelated1
     End Sub
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New ChuHanBGRelated1(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
 
         MyClone.UnknownIntegers = Me.UnknownIntegers

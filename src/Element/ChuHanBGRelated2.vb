@@ -2,13 +2,13 @@ Namespace Element
 ''' <summary>
 ''' Layout: ID, name, one integer, then 10 pairs of integers, 21 integers in all.
 ''' </summary>
-Class ChuHanBGRelated2 : Inherits Common.Element
+Class ChuHanBGRelated2 : Inherits Element
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
         Me._ListType = Common.ListType.ChuHanBGRelated2
     End Sub
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New ChuHanBGRelated2(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
 
         MyClone.UnknownIntegers = Me.UnknownIntegers

@@ -2,13 +2,13 @@ Namespace Element
 ''' <summary>
 ''' Layout: ID, 32-character name, then 120 integers (480 bytes), all held in UnknownIntegers.
 ''' </summary>
-Class ChuHanBGRelated3 : Inherits Common.Element
+Class ChuHanBGRelated3 : Inherits Element
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
         Me._ListType = Common.ListType.ChuHanBGRelated3
     End Sub
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New ChuHanBGRelated3(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
 
         MyClone.UnknownIntegers = Me.UnknownIntegers

@@ -294,7 +294,7 @@ Class Equipment
         End If
 
         'Properties.Requirements
-        RequiredGender = CType(BinaryReader.ReadInt32, Gender)
+        RequiredGender = CType(BinaryReader.ReadInt32, ItemPack.Gender)
         RequiredLevel = BinaryReader.ReadInt32
         RequiredFaction = CType(BinaryReader.ReadInt32, Factions)
         RequiredLastFaction = CType(BinaryReader.ReadInt32, Factions)
@@ -733,14 +733,14 @@ Class Equipment
         End Set
     End Property
 
-    Private _RequiredGender As Gender
+    Private _RequiredGender As ItemPack.Gender
     <Description("Gender required to equip this gear.")> _
     <Category("Requirements")> _
-    Public Property RequiredGender() As Gender
+    Public Property RequiredGender() As ItemPack.Gender
         Get
             Return Me._RequiredGender
         End Get
-        Set(ByVal value As Gender)
+        Set(ByVal value As ItemPack.Gender)
             Me._RequiredGender = value
         End Set
     End Property

@@ -43,7 +43,7 @@ Class EquipmentSubtype
     ''' Read and Write must keep the same order: ID, then 32 characters of name.
     ''' </summary>
     Friend Overrides Sub Read()
-        With ElementFile.BinaryReader()
+        With ElementFile.BinaryReader
             ID = .ReadInt32()
             Name = New String(.ReadChars(32))
         End With

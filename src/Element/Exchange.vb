@@ -6,7 +6,7 @@ Namespace Element
 ''' rows of 6 items, then one trailing integer. The tab, row and item counts are fixed by the
 ''' layout, so every array must keep exactly these lengths.
 ''' </summary>
-Class Exchange : Inherits Common.Element
+Class Exchange : Inherits Element
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
@@ -16,7 +16,7 @@ Class Exchange : Inherits Common.Element
     ''' Builds a new tab, row and item tree, so editing the clone's items leaves this record's items
     ''' untouched.
     ''' </summary>
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New Exchange(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
 
         ' These sizes must match Read: 4 tabs, 8 rows and 6 items.

@@ -43,7 +43,7 @@ Class Lottery : Inherits ElementItem
     End Class
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.Lottery
+        _ListType = ListType.Lottery
     End Sub
     ''' <summary>
     ''' Produces a new Lottery that carries the same field values, then registers it in the element
@@ -190,7 +190,7 @@ End Class
 Class UnknownList19 : Inherits ElementItem
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.UnknownList19
+        _ListType = ListType.UnknownList19
     End Sub
     Friend Overrides Function Clone() As Element
         Dim NewViewList As New UnknownList19(ElementFile)
@@ -248,7 +248,7 @@ Class TitleAttribute : Inherits Element
     Private _AddedAttribute As Integer
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.TitleAttribute
+        _ListType = ListType.TitleAttribute
     End Sub
     ''' <summary>
     ''' The clone carries the same ID, name, title, attribute and unknown integers, and is added to
@@ -324,7 +324,7 @@ End Class
 Class SpecialDefinition : Inherits Element
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.SpecialDefinition
+        _ListType = ListType.SpecialDefinition
     End Sub
     Friend Overrides Function Clone() As Element
         ' This record type refuses cloning. Callers get Nothing back and nothing is added to
@@ -667,7 +667,7 @@ End Class
 Class UnknownList20 : Inherits Element
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.UnknownList20
+        _ListType = ListType.UnknownList20
     End Sub
     ''' <summary>
     ''' Copies the ID, name and unknown integers, then adds the clone to ElementList.
@@ -734,7 +734,7 @@ Class Esper : Inherits ElementItem
     Private _BaseFlightSpeed As Single
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.Esper
+        _ListType = ListType.Esper
     End Sub
     ''' <summary>
     ''' Every field read from the file is carried into the clone, including the view paths and
@@ -986,7 +986,7 @@ Class EsperCatalyst : Inherits ElementItem
     Private _EsperType As EsperTypes
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.EsperCatalyst
+        _ListType = ListType.EsperCatalyst
     End Sub
     ''' <summary>
     ''' Copies every field that Read fills, then adds the clone to ElementList.
@@ -1067,7 +1067,7 @@ End Class
 Class EsperMedium : Inherits ElementItem
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.EsperMedium
+        _ListType = ListType.EsperMedium
     End Sub
     Friend Overrides Function Clone() As Element
         Dim NewList As New EsperMedium(ElementFile)
@@ -1124,7 +1124,7 @@ Class EsperEnergy : Inherits ElementItem
     Private _EnergyAmount As Integer
     Public Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.EsperEnergy
+        _ListType = ListType.EsperEnergy
     End Sub
     ''' <summary>
     ''' Copies every field that Read fills, including the unknown integers, then adds the clone to

@@ -15,7 +15,7 @@ Class GearSeal : Inherits ElementItem
 
         Me._ListType = Common.ListType.GearSeal
     End Sub
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New GearSeal(Me.ElementFile) With {
             .ID = Me.ID, .Name = Me.Name, .DropPathID = Me.DropPathID, .IconPathID = Me.IconPathID, .RequiredGearSlot = Me.RequiredGearSlot,
             .RequiredGearLevel = Me.RequiredGearLevel, .SealElement = Me.SealElement, .SealLevel = Me.SealLevel}

@@ -9,7 +9,7 @@ Class MessageScroll : Inherits ElementItem
 
         Me._ListType = Common.ListType.MessageScroll
     End Sub
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New MessageScroll(Me.ElementFile) With {
             .ID = Me.ID, .Name = Me.Name, .DropPathID = Me.DropPathID, .IconPathID = Me.IconPathID, .SellPrice = Me.SellPrice,
         .BuyPrice = Me.BuyPrice, .StackAmount = Me.StackAmount, .TradeBehavior = Me.TradeBehavior}

@@ -4,13 +4,13 @@ Namespace Element
 ''' <summary>
 ''' Layout: ID, 32-character name, then exactly 500 integers (2000 bytes).
 ''' </summary>
-Class NPCCrafting : Inherits Common.Element
+Class NPCCrafting : Inherits Element
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
         Me._ListType = Common.ListType.NPCCrafting
     End Sub
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New NPCCrafting(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
 
         ' The integers are copied into a new array, so the clone's list can be edited apart from

@@ -8,7 +8,7 @@ Friend Class RemedyType
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
-        _ListType = Element.ListType.RemedyType
+        _ListType = ListType.RemedyType
     End Sub
 
     Friend Overrides Function Clone() As Element
@@ -68,7 +68,7 @@ Friend Class RemedySubtype
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
-        _ListType = Element.ListType.RemedySubtype
+        _ListType = ListType.RemedySubtype
     End Sub
 
     Friend Overrides Function Clone() As Element
@@ -139,7 +139,7 @@ Friend Class Remedy
     Friend Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
-        _ListType = Element.ListType.Remedy
+        _ListType = ListType.Remedy
     End Sub
 
     Friend Overrides Function CanDelete() As Boolean
@@ -311,7 +311,7 @@ Friend Class Remedy
     <System.ComponentModel.Category("Remedy Information")> _
     <System.ComponentModel.Description("This remedy's type.")> _
     <System.ComponentModel.Editor(GetType(UITypeEditor.ListValidateEditor), GetType(Drawing.Design.UITypeEditor))> _
-    <UITypeEditor.ListValidate(Element.ListType.RemedyType)> _
+    <UITypeEditor.ListValidate(ListType.RemedyType)> _
     Public Property Type() As Integer
         Get
             Return _Type
@@ -325,7 +325,7 @@ Friend Class Remedy
     <System.ComponentModel.Category("Remedy Information")> _
     <System.ComponentModel.Description("This remedy's subtype.")> _
     <System.ComponentModel.Editor(GetType(UITypeEditor.ListValidateEditor), GetType(Drawing.Design.UITypeEditor))> _
-    <UITypeEditor.ListValidate(Element.ListType.RemedySubtype)> _
+    <UITypeEditor.ListValidate(ListType.RemedySubtype)> _
     Public Property SubType() As Integer
         Get
             Return _Subtype
@@ -543,7 +543,7 @@ Friend Class MaterialType
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
-        _ListType = Element.ListType.MaterialType
+        _ListType = ListType.MaterialType
     End Sub
 
     Friend Overrides Function Clone() As Element
@@ -595,7 +595,7 @@ Friend Class MaterialSubtype
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
-        _ListType = Element.ListType.MaterialSubtype
+        _ListType = ListType.MaterialSubtype
     End Sub
 
     Friend Overrides Function Clone() As Element
@@ -650,7 +650,7 @@ Friend Class Material
     Friend Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
-        _ListType = Element.ListType.Material
+        _ListType = ListType.Material
     End Sub
 
     Friend Overrides Function Clone() As Element
@@ -756,7 +756,7 @@ Friend Class Material
     <System.ComponentModel.Category("Material Information")> _
     <System.ComponentModel.Description("This material's type.")> _
     <System.ComponentModel.Editor(GetType(UITypeEditor.ListValidateEditor), GetType(Drawing.Design.UITypeEditor))> _
-    <UITypeEditor.ListValidate(Element.ListType.MaterialType)> _
+    <UITypeEditor.ListValidate(ListType.MaterialType)> _
     Public Property Type() As Integer
         Get
             Return _Type
@@ -770,7 +770,7 @@ Friend Class Material
     <System.ComponentModel.Category("Material Information")> _
     <System.ComponentModel.Description("This material's subtype.")> _
     <System.ComponentModel.Editor(GetType(UITypeEditor.ListValidateEditor), GetType(Drawing.Design.UITypeEditor))> _
-    <UITypeEditor.ListValidate(Element.ListType.MaterialSubtype)> _
+    <UITypeEditor.ListValidate(ListType.MaterialSubtype)> _
     Public Property SubType() As Integer
         Get
             Return _Subtype
@@ -790,7 +790,7 @@ Friend Class AuxilaryRefineItem
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
 
-        _ListType = Element.ListType.AuxilaryRefineItem
+        _ListType = ListType.AuxilaryRefineItem
     End Sub
 
     Friend Overrides Function Clone() As Element

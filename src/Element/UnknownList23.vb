@@ -12,7 +12,7 @@ Class UnknownList23 : Inherits ElementItem
     ''' <summary>
     ''' Copies the named fields. The unknown integers are carried over by assigning UnknownIntegers.
     ''' </summary>
-    Friend Overrides Function Clone() As Common.Element
+    Friend Overrides Function Clone() As Element
         Dim MyClone = New UnknownList23(Me.ElementFile) With {
             .ID = Me.ID, .Name = Me.Name, .DropPathID = Me.DropPathID, .IconPathID = Me.IconPathID, .SellPrice = Me.SellPrice,
             .BuyPrice = Me.BuyPrice, .StackAmount = Me.StackAmount, .TradeBehavior = Me.TradeBehavior}

@@ -9,7 +9,7 @@ Class UnknownList31
 
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.UnknownList31
+        _ListType = ListType.UnknownList31
     End Sub
 
     Friend Overrides Function Clone() As Element
@@ -59,7 +59,7 @@ Class UnknownList32
 
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.UnknownList32
+        _ListType = ListType.UnknownList32
     End Sub
 
     Friend Overrides Function Clone() As Element
@@ -99,7 +99,7 @@ Class UnknownList33
 
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.UnknownList33
+        _ListType = ListType.UnknownList33
     End Sub
 
     ''' <summary>

@@ -9,7 +9,7 @@ Class YuanCrystal
 
     Sub New(ByRef ElementFile As ElementFile)
         MyBase.New(ElementFile)
-        _ListType = Element.ListType.YuanCrystal
+        _ListType = ListType.YuanCrystal
     End Sub
 
     Friend Overrides Function Clone() As Element

@@ -1,0 +1,64 @@
+Imports System.IO
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shared by the tests: a scratch working folder, and answers for the program's modal dialogs.
+''' </summary>
+Friend Module TestHelpers
+
+    ''' <summary>
+    ''' Makes an empty folder the working folder, where JadeEdit.cfg is read and written.
+    ''' </summary>
+    Friend Function ScratchFolder() As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "jadeedit-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Environment.CurrentDirectory = folder
+        Return folder
+    End Function
+
+    ''' <summary>
+    ''' Runs action; each message box or input box that opens meanwhile gets the next answer (a
+    ''' button's text, or the text typed into an input box, which is then confirmed). Returns the
+    ''' texts of the message boxes.
+    ''' </summary>
+    Friend Function AnswerDialogs(ByVal action As Action, ByVal ParamArray answers() As String) As List(Of String)
+        Dim messages As New List(Of String)
+        Dim pending As New Queue(Of String)(answers)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If Not f.Modal Or pending.Count = 0 Then Continue For
+                                       Dim answer As String = pending.Dequeue()
+                                       Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                       If text IsNot Nothing Then
+                                           messages.Add(text.GetValue(f))
+                                           Button(f, answer).PerformClick()
+                                       Else
+                                           f.Controls.OfType(Of TextBox).First().Text = answer
+                                           Button(f, "OK").PerformClick()
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Assert.Empty(pending)
+        Return messages
+    End Function
+
+    Private Function Button(ByVal f As Form, ByVal text As String) As Button
+        Return f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = text)
+    End Function
+
+    ''' <summary>
+    ''' Calls a form's private event handler, as the event would.
+    ''' </summary>
+    Friend Sub Raise(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
+        target.GetType.GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {target, If(e, EventArgs.Empty)})
+    End Sub
+End Module
