@@ -6,7 +6,7 @@ Public Class StartTests
     <Fact>
     Public Sub MainWindowKeepsPreferencesInJadeEditCfg()
         ScratchFolder()
-        Dim main As frmMain = JadeEdit.My.MyProject.Forms.frmMain
+        Dim main As New frmMain
         main.Show()
         Assert.True(main.IsMdiContainer)
         Assert.True(File.Exists("JadeEdit.cfg"))
@@ -23,5 +23,6 @@ Public Class StartTests
         restarted.Show()
         Assert.True(restarted.Preferences.CheckUpdatesUseProxy)
         restarted.Close()
+        main.Close()
     End Sub
 End Class

@@ -56,6 +56,57 @@ Friend Module TestHelpers
     End Function
 
     ''' <summary>
+    ''' The main window as the program starts it, shown.
+    ''' </summary>
+    Friend Function MainWindow() As JadeEdit.frmMain
+        Dim main As JadeEdit.frmMain = JadeEdit.My.MyProject.Forms.frmMain
+        main.Show()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' Writes an elements file of version 109 whose 106 lists are empty, in the layout that
+    ''' ElementFile and ElementList read, and loads it.
+    ''' </summary>
+    Friend Function EmptyElementFile(ByVal filename As String) As JadeEdit.Element.ElementFile
+        Using bw As New BinaryWriter(File.Create(filename), Text.Encoding.Unicode)
+            bw.Write(CShort(109))
+            For i As Integer = 1 To 106
+                If i = JadeEdit.ListType.AddedAttribute Then bw.Write(New Byte(5) {})
+                ' The item sizes that NPCDialog and CraftRecipeType are found by.
+                bw.Write(If(i = JadeEdit.ListType.NPCDialog, &H48, If(i = JadeEdit.ListType.CraftRecipeType, 68, 0)))
+                bw.Write(0)
+            Next
+            bw.Write(0)
+        End Using
+        Return New JadeEdit.Element.ElementFile(filename)
+    End Function
+
+    ''' <summary>
+    ''' Sets a property of the element shown in the editor's grid, as the grid does, and raises the
+    ''' grid's PropertyValueChanged.
+    ''' </summary>
+    Friend Sub EditInGrid(ByVal editor As JadeEdit.frmElement, ByVal label As String, ByVal value As Object)
+        Dim root As GridItem = editor.PropertyGrid.SelectedGridItem
+        Do While root.Parent IsNot Nothing
+            root = root.Parent
+        Loop
+        Dim item As GridItem = FindGridItem(root, label)
+        Dim old As Object = item.Value
+        item.PropertyDescriptor.SetValue(editor.PropertyGrid.SelectedObject, value)
+        Raise(editor, "PropertyGrid_PropertyValueChanged", New PropertyValueChangedEventArgs(item, old))
+    End Sub
+
+    Private Function FindGridItem(ByVal parent As GridItem, ByVal label As String) As GridItem
+        For Each child As GridItem In parent.GridItems
+            If child.Label = label And child.PropertyDescriptor IsNot Nothing Then Return child
+            Dim found As GridItem = FindGridItem(child, label)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
     ''' Calls a form's private event handler, as the event would.
     ''' </summary>
     Friend Sub Raise(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)

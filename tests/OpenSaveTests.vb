@@ -1,0 +1,192 @@
+Imports System.IO
+Imports JadeEdit
+
+''' <summary>
+''' Each kind of file through the main window: open, see its contents, edit, save, reopen.
+''' </summary>
+Public Class OpenSaveTests
+
+    <Fact>
+    Public Sub ElementsEditSurvivesSaveAndReopen()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "elements.data")
+        Dim data As Element.ElementFile = EmptyElementFile(filename)
+        data.GetList(ListType.TaskEndMap).Add(New Element.TaskEndMap(data) With {.ID = 7, .Name = "Harbor", .Tasks = New Integer(255) {}})
+        data.Save(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmElement = main.OpenDocument(filename, 1, False)
+        Assert.Equal(108, editor.cmbListPicker.Items.Count)
+        editor.cmbListPicker.SelectedIndex = ListType.TaskEndMap
+        Assert.Equal("Harbor", editor.lstItems.Items(0).SubItems(1).Text)
+        editor.lstItems.Items(0).Selected = True
+        EditInGrid(editor, "Name", "Lighthouse")
+        Assert.Equal("Lighthouse", editor.lstItems.Items(0).SubItems(1).Text)
+        Assert.EndsWith("*", editor.Text)
+
+        Raise(main, "menuSave_Click")
+        Raise(main, "menuClose_Click")
+        Assert.Equal("Lighthouse", New Element.ElementFile(filename).GetList(ListType.TaskEndMap)(0).Name)
+    End Sub
+
+    <Fact>
+    Public Sub ReadOnlyElementsFileIsNotSaved()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "elements.data")
+        Dim data As Element.ElementFile = EmptyElementFile(filename)
+        data.GetList(ListType.TaskEndMap).Add(New Element.TaskEndMap(data) With {.ID = 7, .Name = "Harbor", .Tasks = New Integer(255) {}})
+        data.Save(filename)
+        Dim before As Byte() = File.ReadAllBytes(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmElement = main.OpenDocument(filename, 1, True)
+        editor.cmbListPicker.SelectedIndex = ListType.TaskEndMap
+        editor.lstItems.Items(0).Selected = True
+        EditInGrid(editor, "Name", "Lighthouse")
+
+        Assert.Equal({"This file was opened as read-only. Unable to save."}, AnswerDialogs(Sub() Raise(main, "menuSave_Click"), "OK"))
+        Assert.Equal(before, File.ReadAllBytes(filename))
+        Assert.Equal({"You have unsaved changes to this file! Do you wish to save changes?"}, AnswerDialogs(Sub() Raise(main, "menuClose_Click"), "No"))
+        Assert.True(editor.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub TasksShowTheirSubtasks()
+        ' A task read from zeros ends with its subtask count; that gives the record's length.
+        Dim zeros As New MemoryStream(New Byte(65535) {})
+        Dim probe As New Task.Task(New BinaryReader(zeros, Text.Encoding.Unicode), 1)
+        Dim length As Integer = zeros.Position
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "tasks.data")
+        Using bw As New BinaryWriter(File.Create(filename), Text.Encoding.Unicode)
+            bw.Write(New Byte() {1, 0, 0, 0})
+            WriteInts(bw, 1, 12)
+            For Each entry In {(1, "Voyage", 1), (2, "Set sail", 0)}
+                Dim record(length - 1) As Byte
+                BitConverter.GetBytes(entry.Item1).CopyTo(record, 0)
+                Text.Encoding.Unicode.GetBytes(entry.Item2).CopyTo(record, 4)
+                BitConverter.GetBytes(entry.Item3).CopyTo(record, length - 4)
+                bw.Write(record)
+            Next
+        End Using
+
+        Dim editor As frmTask = MainWindow().OpenDocument(filename, 2, False)
+        Assert.StartsWith("[1] Voyage", editor.lstTasks.Nodes(0).Text)
+        Assert.StartsWith("[2] Set sail", editor.lstTasks.Nodes(0).Nodes(0).Text)
+        editor.lstTasks.SelectedNode = editor.lstTasks.Nodes(0).Nodes(0)
+        Assert.Equal(2, DirectCast(editor.PropertyGrid.SelectedObject, Task.Task).ID)
+        editor.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AIPolicyMessageSurvivesSaveAndReopen()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "aipolicy.data")
+        Using bw As New BinaryWriter(File.Create(filename), Text.Encoding.Unicode)
+            WriteInts(bw, 0, 1, 0, 100, 1, 0, 5)
+            bw.Write(New Byte(130) {})
+            WriteInts(bw, 0, 0, 0, 1, AIPolicy.Procedure.ProcedureType.Broadcast_Message, 8)
+            bw.Write("Help".ToCharArray())
+            bw.Write(0)
+        End Using
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmAIPolicy = main.OpenDocument(filename, 3, False)
+        editor.lstItems.SelectedNode = editor.lstItems.Nodes(0).Nodes(0)
+        Assert.Equal("[Broadcast_Message], Help", editor.lstActions.Items(0))
+        editor.lstActions.SelectedIndex = 0
+        editor.txtBroadcastMessage_Message.Text = "Retreat"
+        editor.btnApply.PerformClick()
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Assert.Equal("Retreat", New AIPolicyFile(filename).ActionControllers(0).ActionSets(0).Procedures(0).Parameters(0))
+    End Sub
+
+    <Fact>
+    Public Sub ContestQuestionSurvivesSaveAndReopen()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "contest.data")
+        Dim data As New ContestFile
+        Dim question As New Contest.Question With {.Text = "Two and two?", .CorrectAnswer = 1}
+        question.AddAnswer(New Contest.Answer With {.Text = "Four"})
+        question.AddAnswer(New Contest.Answer With {.Text = "Five"})
+        data.Questions.Add(question)
+        data.Save(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmContest = main.OpenDocument(filename, 4, False)
+        editor.lstQuestions.Items(0).Selected = True
+        Assert.Equal("Four", editor.lstAnswers.Items(0).Text)
+        editor.txtQuestion.Text = "Three and three?"
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Assert.Equal("Three and three?", New ContestFile(filename).Questions(0).Text)
+    End Sub
+
+    <Fact>
+    Public Sub CashShopItemSurvivesSaveAndReopen()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "gshop.data")
+        Dim data As New GShopFile With {.header = New Byte(3) {}}
+        Dim category As New GShop.GShopCategory With {.Name = "Potions"}
+        category.SubCategories.Add("Healing")
+        data.GShopCategories.Add(category)
+        data.GShopItems.Add(New GShop.GShopItem With {.Name = "Tonic", .IconPath = "", .ItemID = 5})
+        data.Save(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmGShop = main.OpenDocument(filename, 5, False)
+        editor.lstItems.SelectedNode = editor.lstItems.Nodes(0).Nodes(0).Nodes(0)
+        Assert.Equal("5", editor.txtItemID.Text)
+        editor.txtName.Text = "Elixir"
+        editor.btnApplyChanges.PerformClick()
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Assert.StartsWith("Elixir", New GShopFile(filename).GShopItems(0).Name)
+    End Sub
+
+    <Fact>
+    Public Sub NPCSpawnSurvivesSaveAndReopen()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "npcgen.data")
+        Using bw As New BinaryWriter(File.Create(filename))
+            WriteInts(bw, 10, 0, 0, 0, 0)
+        End Using
+        Dim data As New NPCGenFile(filename)
+        Dim spawn As New NPCGen.Creature With {.X = 1.5}
+        spawn.Creatures.Add(New NPCGen.Creatured With {.ID = 1234})
+        data.Creatures.Add(spawn)
+        data.Write(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmNPCGen = main.OpenDocument(filename, 6, False)
+        Assert.Equal("1234", editor.lstCreatures.Nodes(0).Text)
+        editor.lstCreatures.SelectedNode = editor.lstCreatures.Nodes(0)
+        editor.Creature_X.Text = "2.5"
+        editor.btnApplyChanges.PerformClick()
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Assert.Equal(2.5F, New NPCGenFile(filename).Creatures(0).X)
+    End Sub
+
+    <Fact>
+    Public Sub ModelPathSurvivesSaveAndReopen()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "path.data")
+        Dim data As New PathFile
+        data.Paths.Add(New Path.Path With {.ID = 1, .Path = "models\ship.ecm"})
+        data.Save(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmPath = main.OpenDocument(filename, 7, False)
+        Assert.Equal("models\ship.ecm", editor.lstPaths.Items(0).SubItems(1).Text)
+        editor.lstPaths.Items(0).Selected = True
+        editor.txtPath.Text = "models\boat.ecm"
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Assert.Equal("models\boat.ecm", New PathFile(filename).Paths(0).Path)
+    End Sub
+
+    Private Sub WriteInts(ByVal bw As BinaryWriter, ByVal ParamArray values() As Integer)
+        For Each value As Integer In values
+            bw.Write(value)
+        Next
+    End Sub
+End Class
