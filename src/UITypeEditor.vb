@@ -126,6 +126,24 @@ Namespace UITypeEditor
             Return form
         End Function
 
+        ''' <summary>
+        ''' Returns a new collection of the same type holding the edited items, so the grid sees a
+        ''' changed value.
+        ''' </summary>
+        Protected Overrides Function SetItems(ByVal editValue As Object, ByVal value() As Object) As Object
+            Dim items As IList
+            If TypeOf editValue Is Array Then
+                items = Array.CreateInstance(editValue.GetType.GetElementType, value.Length)
+                Array.Copy(value, DirectCast(items, Array), value.Length)
+            Else
+                items = Activator.CreateInstance(editValue.GetType)
+                For Each item As Object In value
+                    items.Add(item)
+                Next
+            End If
+            Return items
+        End Function
+
         Private Sub HideAddRemove(ByVal parent As Control)
             For Each c As Control In parent.Controls
                 If TypeOf c Is Button AndAlso (c.Text.Contains("Add") Or c.Text.Contains("Remove")) Then c.Visible = False

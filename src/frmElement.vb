@@ -144,7 +144,7 @@ Public Class frmElement
         ' e.OldValue does not seem to be updated if the value is changed through items other than a text box.
         Dim pva As UITypeEditor.PropertyVersionAttribute = DirectCast(e.ChangedItem.PropertyDescriptor.Attributes.Item(GetType(UITypeEditor.PropertyVersionAttribute)), UITypeEditor.PropertyVersionAttribute)
         ' This only warns; the new value has already been applied and is kept.
-        If Not pva Is Nothing AndAlso pva.Version >= DirectCast(Me.Tag, ElementFile).Version Then
+        If Not pva Is Nothing AndAlso pva.Version > DirectCast(Me.Tag, ElementFile).Version Then
             ' This property is intended for a later version than the version being edited.
             Dim message As String = "Incorrect version"
             MsgBox(message)

@@ -65,13 +65,13 @@ Friend Module TestHelpers
     End Function
 
     ''' <summary>
-    ''' Writes an elements file of version 109 whose 106 lists are empty, in the layout that
+    ''' Writes an elements file (by default version 109 with 106 lists) whose lists are empty, in the layout that
     ''' ElementFile and ElementList read, and loads it.
     ''' </summary>
-    Friend Function EmptyElementFile(ByVal filename As String) As JadeEdit.Element.ElementFile
+    Friend Function EmptyElementFile(ByVal filename As String, Optional ByVal version As Short = 109, Optional ByVal lists As Integer = 106) As JadeEdit.Element.ElementFile
         Using bw As New BinaryWriter(File.Create(filename), Text.Encoding.Unicode)
-            bw.Write(CShort(109))
-            For i As Integer = 1 To 106
+            bw.Write(version)
+            For i As Integer = 1 To lists
                 If i = JadeEdit.ListType.AddedAttribute Then bw.Write(New Byte(5) {})
                 ' The item sizes that NPCDialog and CraftRecipeType are found by.
                 bw.Write(If(i = JadeEdit.ListType.NPCDialog, &H48, If(i = JadeEdit.ListType.CraftRecipeType, 68, 0)))
@@ -87,15 +87,19 @@ Friend Module TestHelpers
     ''' grid's PropertyValueChanged.
     ''' </summary>
     Friend Sub EditInGrid(ByVal editor As JadeEdit.frmElement, ByVal label As String, ByVal value As Object)
-        Dim root As GridItem = editor.PropertyGrid.SelectedGridItem
-        Do While root.Parent IsNot Nothing
-            root = root.Parent
-        Loop
-        Dim item As GridItem = FindGridItem(root, label)
+        Dim item As GridItem = GridItemOf(editor, label)
         Dim old As Object = item.Value
         item.PropertyDescriptor.SetValue(editor.PropertyGrid.SelectedObject, value)
         Raise(editor, "PropertyGrid_PropertyValueChanged", New PropertyValueChangedEventArgs(item, old))
     End Sub
+
+    Friend Function GridItemOf(ByVal editor As JadeEdit.frmElement, ByVal label As String) As GridItem
+        Dim root As GridItem = editor.PropertyGrid.SelectedGridItem
+        Do While root.Parent IsNot Nothing
+            root = root.Parent
+        Loop
+        Return FindGridItem(root, label)
+    End Function
 
     Private Function FindGridItem(ByVal parent As GridItem, ByVal label As String) As GridItem
         For Each child As GridItem In parent.GridItems

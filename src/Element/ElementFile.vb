@@ -287,6 +287,8 @@ Namespace Element
             Dim retcol As New Collection
             Dim elm As Element
             For Each thistype As ListType In ItemTypeList
+                ' Files of older versions end before the later lists.
+                If thistype > ElementLists.Count Then Continue For
                 For Each elm In Me.GetList(thistype)
                     If Not retcol.Contains(elm.ID) Then
                         retcol.Add(elm.Name, elm.ID)

@@ -451,7 +451,7 @@ Class Equipment
         BinaryWriter.Write(UnknownIntegers(6))
         BinaryWriter.Write(UnknownIntegers(7))
 
-        If Me.Version >= 130 Then
+        If Me.Version >= 123 Then
             BinaryWriter.Write(UnknownIntegers(8))
             BinaryWriter.Write(UnknownIntegers(9))
             BinaryWriter.Write(UnknownIntegers(10))
@@ -466,7 +466,7 @@ Class Equipment
         BinaryWriter.Write(CInt(RequiredLastLastFaction))
         BinaryWriter.Write(CInt(RequiredLastLastLastFaction))
 
-        If Me.Version >= 130 Then
+        If Me.Version >= 123 Then
             BinaryWriter.Write(CInt(RequiredRace))
         End If
 
