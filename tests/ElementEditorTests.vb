@@ -131,11 +131,16 @@ Public Class ElementEditorTests
         Assert.Equal({"Incorrect version", "Incorrect version"}, AnswerDialogs(Sub() EditInGrid(editor, "PathID3", 5), "OK", "OK"))
         editor.Close()
 
+        ' A newer file keeps the layout of its version through save and reopen.
         data = EmptyElementFile(_FileName, 123, 114)
         Add(Of Element.Equipment)(data, 1, "Sabre")
-        editor = Open(data, ListType.Equipment)
+        Add(Of Element.Monster)(data, 30, "Crab").DropTable2 = 3
+        Assert.Empty(AnswerDialogs(Sub() editor = Open(data, ListType.Equipment)))
         Assert.Empty(AnswerDialogs(Sub() EditInGrid(editor, "PathID3", 5)))
-        Assert.Equal(5, DirectCast(SaveAndReopen(editor, ListType.Equipment)(0), Element.Equipment).PathID3)
+        Dim reopened As List(Of Element.Element) = Nothing
+        Assert.Empty(AnswerDialogs(Sub() reopened = SaveAndReopen(editor, ListType.Equipment)))
+        Assert.Equal(5, DirectCast(reopened(0), Element.Equipment).PathID3)
+        Assert.Equal(3, DirectCast(New Element.ElementFile(_FileName).GetList(ListType.Monster)(0), Element.Monster).DropTable2)
     End Sub
 
     <Fact>

@@ -21,7 +21,7 @@ Friend Module TestHelpers
     ''' <summary>
     ''' Runs action; each message box or input box that opens meanwhile gets the next answer (a
     ''' button's text, or the text typed into an input box, which is then confirmed). Returns the
-    ''' texts of the message boxes.
+    ''' texts of the message boxes, and of any dialog beyond the answers.
     ''' </summary>
     Friend Function AnswerDialogs(ByVal action As Action, ByVal ParamArray answers() As String) As List(Of String)
         Dim messages As New List(Of String)
@@ -29,10 +29,14 @@ Friend Module TestHelpers
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If Not f.Modal Or pending.Count = 0 Then Continue For
-                                       Dim answer As String = pending.Dequeue()
+                                       If Not f.Modal Then Continue For
+                                       ' A dialog beyond the answers is recorded and closed, so the test fails instead of hanging.
+                                       Dim answer As String = If(pending.Count > 0, pending.Dequeue(), Nothing)
                                        Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                       If text IsNot Nothing Then
+                                       If answer Is Nothing Then
+                                           messages.Add(If(text Is Nothing, f.Text, text.GetValue(f)))
+                                           f.Controls.OfType(Of Button).First().PerformClick()
+                                       ElseIf text IsNot Nothing Then
                                            messages.Add(text.GetValue(f))
                                            Button(f, answer).PerformClick()
                                        Else

@@ -269,27 +269,31 @@ Friend Class Monster : Inherits Element
     BinaryWriter.Write(UnknownFloats(0))
     BinaryWriter.Write(_UnknownIntegers(10))
     BinaryWriter.Write(_UnknownIntegers(11))
+    ' Integers that newer versions add shift the indices of the later ones by o.
+    Dim o As Integer = 0
+    If Version >= 130 Then BinaryWriter.Write(_UnknownIntegers(12)) : o = 1
     BinaryWriter.Write(Level)
     BinaryWriter.Write(CType(MonsterType, Integer))
     For I As Integer = 12 To 16
-      BinaryWriter.Write(_UnknownIntegers(I))
+      BinaryWriter.Write(_UnknownIntegers(I + o))
     Next
     BinaryWriter.Write(UnknownFloats(1))
     BinaryWriter.Write(Range)
     For I As Integer = 17 To 19
-      BinaryWriter.Write(UnknownIntegers(I))
+      BinaryWriter.Write(UnknownIntegers(I + o))
     Next
     BinaryWriter.Write(AgroDistance)
     BinaryWriter.Write(AgroTime)
     BinaryWriter.Write(UnknownFloats(2))
-    BinaryWriter.Write(UnknownIntegers(20))
-    BinaryWriter.Write(UnknownIntegers(21))
+    BinaryWriter.Write(UnknownIntegers(20 + o))
+    BinaryWriter.Write(UnknownIntegers(21 + o))
     BinaryWriter.Write(UnknownFloats(3))
     BinaryWriter.Write(UnknownFloats(4))
     BinaryWriter.Write(AIPolicy)
     For I As Integer = 22 To 24
-      BinaryWriter.Write(UnknownIntegers(I))
+      BinaryWriter.Write(UnknownIntegers(I + o))
     Next
+    If Version >= 123 Then BinaryWriter.Write(UnknownIntegers(25 + o)) : o += 1
     BinaryWriter.Write(Experience)
     BinaryWriter.Write(Money)
     BinaryWriter.Write(MoneyGiveTake)
@@ -313,19 +317,25 @@ Friend Class Monster : Inherits Element
       BinaryWriter.Write(UnknownFloats(I))
     Next
     For I As Integer = 25 To 29
-      BinaryWriter.Write(UnknownIntegers(I))
+      BinaryWriter.Write(UnknownIntegers(I + o))
     Next
     BinaryWriter.Write(DropCount)
     BinaryWriter.Write(DropTable1)
+    If Version >= 123 Then
+      BinaryWriter.Write(DropTable1Chance)
+      BinaryWriter.Write(DropTable2)
+      BinaryWriter.Write(DropTable2Chance)
+    End If
     ' 30 To 93 is 64 values: the single integer read after the drop fields plus the 63 read by the
     ' loop that follows.
     For I As Integer = 30 To 93
-      BinaryWriter.Write(UnknownIntegers(I))
+      BinaryWriter.Write(UnknownIntegers(I + o))
     Next
     ' Floats 22 to 25 are the last four read, which gives 26 floats in total.
     For I As Integer = 22 To 25
       BinaryWriter.Write(UnknownFloats(I))
     Next
+    If Version >= 130 Then BinaryWriter.Write(UnknownIntegers(94 + o))
   End Sub
 
   Public Enum MonsterTypes As Integer
