@@ -397,6 +397,9 @@ Partial Public Class frmGShop
         If Not Me.lstItems.SelectedNode Is Nothing Then
             If Me.lstItems.SelectedNode.Tag.GetType Is GetType(JadeEdit.GShop.GShopItem) Then
                 Dim tag As New JadeEdit.GShop.GShopItem
+                ' Save writes an item's Category and SubCategory as stored, so they name its place.
+                tag.Category = Me.lstItems.SelectedNode.Parent.Parent.Index
+                tag.SubCategory = Me.lstItems.SelectedNode.Parent.Index
                 Dim NewItemNode As New TreeNode
                 NewItemNode.Tag = tag
                 NewItemNode.Text = tag.Name
@@ -569,6 +572,8 @@ Partial Public Class frmGShop
 
     Private Sub NewItemToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewItemToolStripMenuItem.Click
         Dim tag As New JadeEdit.GShop.GShopItem
+        tag.Category = Me.lstItems.SelectedNode.Parent.Index
+        tag.SubCategory = Me.lstItems.SelectedNode.Index
         Dim NewItemNode As New TreeNode
         NewItemNode.Tag = tag
         NewItemNode.Text = tag.Name

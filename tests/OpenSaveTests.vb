@@ -184,6 +184,34 @@ Public Class OpenSaveTests
         Assert.Equal("models\boat.ecm", New PathFile(filename).Paths(0).Path)
     End Sub
 
+    <Fact>
+    Public Sub CashShopAddsMovesAndDeletesItemsInTheirSubcategory()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "gshop.data")
+        Dim data As New GShopFile With {.header = New Byte(3) {}}
+        Dim category As New GShop.GShopCategory With {.Name = "Potions"}
+        category.SubCategories.AddRange({"Healing", "Mana"})
+        data.GShopCategories.Add(category)
+        data.GShopItems.Add(New GShop.GShopItem With {.Name = "Tonic", .IconPath = "", .SubCategory = 1})
+        data.Save(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmGShop = main.OpenDocument(filename, 5, False)
+        Dim mana As TreeNode = editor.lstItems.Nodes(0).Nodes(1)
+        editor.lstItems.SelectedNode = mana.Nodes(0)
+        editor.btnAdd.PerformClick()
+        Assert.Equal({"Tonic", "New Item"}, mana.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        editor.btnMoveUp.PerformClick()
+        Assert.Equal({"New Item", "Tonic"}, mana.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        editor.lstItems.SelectedNode = mana.Nodes(1)
+        Assert.Equal({"Are you sure you want to delete the item?"}, AnswerDialogs(Sub() editor.btnDelete.PerformClick(), "Yes"))
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Dim saved As GShop.GShopItem = Assert.Single(New GShopFile(filename).GShopItems)
+        Assert.StartsWith("New Item", saved.Name)
+        Assert.Equal(1, saved.SubCategory)
+    End Sub
+
     Private Sub WriteInts(ByVal bw As BinaryWriter, ByVal ParamArray values() As Integer)
         For Each value As Integer In values
             bw.Write(value)

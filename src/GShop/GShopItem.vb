@@ -44,6 +44,7 @@ Public Class GShopItem
     Sub New()
         _Name = "New Item"
         _Description = "Description"
+        _IconPath = ""
     End Sub
 
     Property ItemID As Integer
