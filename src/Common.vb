@@ -76,19 +76,8 @@ Public Module Common
 
             ' Anything other than four dot-separated parts counts as no update.
             If (a.Length = 4) Then
-                With My.Application.Info.Version
-                    ' String parts are converted to numbers for comparison; a non-numeric part
-                    ' throws InvalidCastException.
-                    If a(0) > .Major Then
-                        update = True
-                    ElseIf a(1) > .Minor Then
-                        update = True
-                    ElseIf a(2) > .MajorRevision Then
-                        update = True
-                    ElseIf a(3) > .MinorRevision Then
-                        update = True
-                    End If
-                End With
+                ' Compared part by part from the major number on; a non-numeric part throws.
+                update = New Version(t) > My.Application.Info.Version
             End If
 
             If update Then

@@ -19,10 +19,12 @@ Public Class HostTests
             startup.Save()
             Assert.Equal({"There is a new version. Click OK for more information."}, AnswerDialogs(Sub() Call New frmMain().Show(), "Cancel"))
         End Using
-        Using host As New StandInServer(GetType(frmMain).Assembly.GetName().Version.ToString(), IO.Path.Combine(folder, "reports"))
-            host.Start()
-            Assert.Equal({"Program version up to date."}, AnswerDialogs(Sub() Raise(main, "menuCheckUpdates_Click"), "OK"))
-        End Using
+        For Each older As String In {GetType(frmMain).Assembly.GetName().Version.ToString(), "0.9.0.0"}
+            Using host As New StandInServer(older, IO.Path.Combine(folder, "reports"))
+                host.Start()
+                Assert.Equal({"Program version up to date."}, AnswerDialogs(Sub() Raise(main, "menuCheckUpdates_Click"), "OK"))
+            End Using
+        Next
     End Sub
 
     <Fact>
