@@ -239,12 +239,7 @@ Public Class ElementEditorTests
         main.Preferences = New Preferences With {.EnableGlobalElements = True, .GlobalElementsFilename = _FileName}
 
         Dim spawns As String = IO.Path.Combine(IO.Path.GetDirectoryName(_FileName), "npcgen.data")
-        Using bw As New BinaryWriter(File.Create(spawns))
-            For Each value As Integer In {10, 0, 0, 0, 0}
-                bw.Write(value)
-            Next
-        End Using
-        Dim npcgen As New NPCGenFile(spawns)
+        Dim npcgen As NPCGenFile = EmptyNPCGenFile(spawns)
         npcgen.Creatures.Add(New NPCGen.Creature)
         npcgen.Creatures(0).Creatures.Add(New NPCGen.Creatured With {.ID = 30})
         npcgen.Resources.Add(New NPCGen.Resource)

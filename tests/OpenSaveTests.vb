@@ -8,10 +8,7 @@ Public Class OpenSaveTests
 
     <Fact>
     Public Sub ElementsEditSurvivesSaveAndReopen()
-        Dim filename As String = IO.Path.Combine(ScratchFolder(), "elements.data")
-        Dim data As Element.ElementFile = EmptyElementFile(filename)
-        data.GetList(ListType.TaskEndMap).Add(New Element.TaskEndMap(data) With {.ID = 7, .Name = "Harbor", .Tasks = New Integer(255) {}})
-        data.Save(filename)
+        Dim filename As String = HarborFile()
 
         Dim main As frmMain = MainWindow()
         Dim editor As frmElement = main.OpenDocument(filename, 1, False)
@@ -30,10 +27,7 @@ Public Class OpenSaveTests
 
     <Fact>
     Public Sub ReadOnlyElementsFileIsNotSaved()
-        Dim filename As String = IO.Path.Combine(ScratchFolder(), "elements.data")
-        Dim data As Element.ElementFile = EmptyElementFile(filename)
-        data.GetList(ListType.TaskEndMap).Add(New Element.TaskEndMap(data) With {.ID = 7, .Name = "Harbor", .Tasks = New Integer(255) {}})
-        data.Save(filename)
+        Dim filename As String = HarborFile()
         Dim before As Byte() = File.ReadAllBytes(filename)
 
         Dim main As frmMain = MainWindow()
@@ -145,10 +139,7 @@ Public Class OpenSaveTests
     <Fact>
     Public Sub NPCSpawnSurvivesSaveAndReopen()
         Dim filename As String = IO.Path.Combine(ScratchFolder(), "npcgen.data")
-        Using bw As New BinaryWriter(File.Create(filename))
-            WriteInts(bw, 10, 0, 0, 0, 0)
-        End Using
-        Dim data As New NPCGenFile(filename)
+        Dim data As NPCGenFile = EmptyNPCGenFile(filename)
         Dim spawn As New NPCGen.Creature With {.X = 1.5}
         spawn.Creatures.Add(New NPCGen.Creatured With {.ID = 1234})
         data.Creatures.Add(spawn)
@@ -212,9 +203,14 @@ Public Class OpenSaveTests
         Assert.Equal(1, saved.SubCategory)
     End Sub
 
-    Private Sub WriteInts(ByVal bw As BinaryWriter, ByVal ParamArray values() As Integer)
-        For Each value As Integer In values
-            bw.Write(value)
-        Next
-    End Sub
+    ''' <summary>
+    ''' An elements file whose TaskEndMap list holds one item, 7: Harbor.
+    ''' </summary>
+    Private Function HarborFile() As String
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "elements.data")
+        Dim data As Element.ElementFile = EmptyElementFile(filename)
+        data.GetList(ListType.TaskEndMap).Add(New Element.TaskEndMap(data) With {.ID = 7, .Name = "Harbor", .Tasks = New Integer(255) {}})
+        data.Save(filename)
+        Return filename
+    End Function
 End Class

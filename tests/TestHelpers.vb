@@ -87,6 +87,22 @@ Friend Module TestHelpers
     End Function
 
     ''' <summary>
+    ''' Writes an NPC spawn file with no entries (version, then four zero counts) and loads it.
+    ''' </summary>
+    Friend Function EmptyNPCGenFile(ByVal filename As String) As JadeEdit.NPCGenFile
+        Using bw As New BinaryWriter(File.Create(filename))
+            WriteInts(bw, 10, 0, 0, 0, 0)
+        End Using
+        Return New JadeEdit.NPCGenFile(filename)
+    End Function
+
+    Friend Sub WriteInts(ByVal bw As BinaryWriter, ByVal ParamArray values() As Integer)
+        For Each value As Integer In values
+            bw.Write(value)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Sets a property of the element shown in the editor's grid, as the grid does, and raises the
     ''' grid's PropertyValueChanged.
     ''' </summary>
