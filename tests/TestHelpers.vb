@@ -70,13 +70,14 @@ Friend Module TestHelpers
 
     ''' <summary>
     ''' Writes an elements file (by default version 109 with 106 lists) whose lists are empty, in the layout that
-    ''' ElementFile and ElementList read, and loads it.
+    ''' ElementFile and ElementList read (with their prefix bytes), and loads it.
     ''' </summary>
     Friend Function EmptyElementFile(ByVal filename As String, Optional ByVal version As Short = 109, Optional ByVal lists As Integer = 106) As JadeEdit.Element.ElementFile
         Using bw As New BinaryWriter(File.Create(filename), Text.Encoding.Unicode)
             bw.Write(version)
             For i As Integer = 1 To lists
                 If i = JadeEdit.ListType.AddedAttribute Then bw.Write(New Byte(5) {})
+                If version >= 130 And {JadeEdit.ListType.TeleportItem, JadeEdit.ListType.CraftSubtype, JadeEdit.ListType.UnknownList16, JadeEdit.ListType.ChuHanBGRelated2}.Contains(i) Then bw.Write(New Byte(7) {})
                 ' The item sizes that NPCDialog and CraftRecipeType are found by.
                 bw.Write(If(i = JadeEdit.ListType.NPCDialog, &H48, If(i = JadeEdit.ListType.CraftRecipeType, 68, 0)))
                 bw.Write(0)

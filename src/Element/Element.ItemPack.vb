@@ -241,15 +241,19 @@ Namespace Element
                 .Write(DropPathID)
                 .Write(IconPathID)
                 .Write(RequiredLevelMin)
-                .Write(RequiredLevelMax)
+                If Version >= 111 Then .Write(RequiredLevelMax)
                 .Write(UnknownIntegers(0))
+                ' Integers that newer versions add shift the indices of the later ones by o.
+                Dim o As Integer = 0
+                If Version >= 130 Then .Write(UnknownIntegers(1)) : o = 1
                 .Write(CInt(RequiredGender))
+                If Version >= 123 Then .Write(UnknownIntegers(1 + o)) : o += 1
                 .Write(RequiredFaction)
                 .Write(CInt(RequiredAscension))
                 .Write(OpenTime)
                 .Write(SuccessChance)
-                .Write(UnknownIntegers(1))
-                .Write(UnknownIntegers(2))
+                .Write(UnknownIntegers(1 + o))
+                .Write(UnknownIntegers(2 + o))
                 .Write(RequiredItem1)
                 .Write(RequiredItem1Qty)
                 .Write(RequiredItem2)
@@ -644,9 +648,8 @@ Namespace Element
             With Me.ElementFile.BinaryWriter
                 .Write(ID)
                 WriteString(Me.ElementFile.BinaryWriter, 32, Name)
-                ' Values are written by index, so UnknownIntegers must hold at least 526 entries
-                ' here.
-                For i As Integer = 1 To 526
+                ' Every value Read added is written, so the count follows the version.
+                For i As Integer = 1 To UnknownIntegers.Count
                     .Write(UnknownIntegers(i - 1))
                 Next
             End With
@@ -816,8 +819,8 @@ Namespace Element
             With Me.ElementFile.BinaryWriter
                 .Write(ID)
                 WriteString(Me.ElementFile.BinaryWriter, 32, Name)
-                ' Values are written by index, so UnknownIntegers must hold at least 18 entries.
-                For i As Integer = 1 To 18
+                ' Every value Read added is written, so the count follows the version.
+                For i As Integer = 1 To UnknownIntegers.Count
                     .Write(UnknownIntegers(i - 1))
                 Next
             End With
@@ -879,8 +882,8 @@ Namespace Element
             With Me.ElementFile.BinaryWriter
                 .Write(ID)
                 WriteString(Me.ElementFile.BinaryWriter, 32, Name)
-                ' Values are written by index, so UnknownIntegers must hold at least 201 entries.
-                For i As Integer = 1 To 201
+                ' Every value Read added is written, so the count follows the version.
+                For i As Integer = 1 To UnknownIntegers.Count
                     .Write(UnknownIntegers(i - 1))
                 Next
             End With

@@ -841,6 +841,11 @@ Namespace Element
                     .Write(_Pet(i - 1))
                 Next
 
+                If Version >= 137 Then
+                    For i = 1 To 500
+                        .Write(_UnknownVer137(i - 1))
+                    Next
+                End If
             End With
         End Sub
 

@@ -880,7 +880,7 @@ Namespace Element
 
             ' Indices 9 to 18 are the values read after the crit fields: nine are always present,
             ' and index 18 is the one Read adds only when Version is 111 or later.
-            For i = 9 To 18
+            For i = 9 To UnknownIntegers.Count - 1
                 BinaryWriter.Write(UnknownIntegers.Item(i))
             Next
 
@@ -1182,8 +1182,8 @@ Namespace Element
             BinaryWriter.Write(LastLastFaction)
             BinaryWriter.Write(LastLastLastFaction)
 
-            ' Each skill is written as f then Rank, the order Read expects.
-            For i = 1 To 12
+            ' Each skill is written as f then Rank, the order Read expects; 14 from version 123.
+            For i = 1 To Skills.Length
                 BinaryWriter.Write(Skills(i - 1).f)
                 BinaryWriter.Write(Skills(i - 1).Rank)
             Next
@@ -1319,8 +1319,9 @@ Namespace Element
             BinaryWriter.Write(LastFaction)
             BinaryWriter.Write(LastLastFaction)
             BinaryWriter.Write(LastLastLastFaction)
-            ' Indices 0 to 209 are written in the order Read filled them.
-            For i = 1 To 210
+            ' Indices 0 to 209, and 210 to 213 from version 123, are written in the order Read
+            ' filled them.
+            For i = 1 To UnknownIntegers.Count
                 BinaryWriter.Write(UnknownIntegers.Item(i - 1))
             Next
 
@@ -1399,8 +1400,9 @@ Namespace Element
             ' The float sits between the two integer blocks in the file and is kept at
             ' UnknownFloats index 0.
             BinaryWriter.Write(UnknownFloats.Item(0))
-            ' Indices 5 to 7 are the three integers read after the float.
-            For i = 5 To 7
+            ' Indices 5 to 7 are the three integers read after the float, and 8 follows from
+            ' version 123.
+            For i = 5 To UnknownIntegers.Count - 1
                 BinaryWriter.Write(UnknownIntegers.Item(i))
 
             Next

@@ -430,6 +430,10 @@ Class SpecialDefinition : Inherits Element
         BinaryWriter.Write(UnknownIntegers(5))
         BinaryWriter.Write(UnknownIntegers(6))
         BinaryWriter.Write(MakeoverItem)
+        If Version >= 130 Then
+            BinaryWriter.Write(UnknownIntegers(7))
+            BinaryWriter.Write(UnknownIntegers(8))
+        End If
     End Sub
     Private _DroppedMoneyItem As Integer
     Private _WorldChatItem As Integer
@@ -852,7 +856,9 @@ Class Esper : Inherits ElementItem
         WriteString(BinaryWriter, 16, Type)
         ' Unknown integers 0 to 6 sit between Type and RequiredLevel, in the order Read appended
         ' them.
-        For i As Integer = 1 To 7
+        ' From version 123 four more follow, and the indices of the later ones move up by o.
+        Dim o As Integer = If(Version >= 123, 4, 0)
+        For i As Integer = 1 To 7 + o
             BinaryWriter.Write(UnknownIntegers(i - 1))
         Next
         BinaryWriter.Write(RequiredLevel)
@@ -860,24 +866,25 @@ Class Esper : Inherits ElementItem
         BinaryWriter.Write(CType(RequiredLastFaction, Integer))
         BinaryWriter.Write(CType(RequiredLastLastFaction, Integer))
         BinaryWriter.Write(CType(RequiredLastLastLastFaction, Integer))
-        ' RequiredTier follows the faction slots directly in this layout.
+        ' RequiredRace sits between the faction slots and RequiredTier from version 123.
+        If Version >= 123 Then BinaryWriter.Write(CType(RequiredRace, Integer))
         BinaryWriter.Write(RequiredTier)
         For i As Integer = 7 To 11
-            BinaryWriter.Write(UnknownIntegers(i))
+            BinaryWriter.Write(UnknownIntegers(i + o))
         Next
         For i As Integer = 1 To 3
             BinaryWriter.Write(UnknownFloats(i - 1))
         Next
         For i As Integer = 12 To 14
-            BinaryWriter.Write(UnknownIntegers(i))
+            BinaryWriter.Write(UnknownIntegers(i + o))
         Next
         ' The flight fields sit between unknown integer 15's block and the trailing price fields,
         ' in the same order as Read.
         BinaryWriter.Write(CType(IsFlightEsper, Integer))
         BinaryWriter.Write(BaseFlightSpeed)
-        BinaryWriter.Write(UnknownIntegers(15))
+        BinaryWriter.Write(UnknownIntegers(15 + o))
         BinaryWriter.Write(UnknownFloats(3))
-        BinaryWriter.Write(UnknownIntegers(16))
+        BinaryWriter.Write(UnknownIntegers(16 + o))
         BinaryWriter.Write(SellPrice)
         BinaryWriter.Write(BuyPrice)
         BinaryWriter.Write(StackAmount)

@@ -392,25 +392,29 @@ Class NPC
             .Write(UnknownIntegers(4))
             .Write(UnknownIntegers(5))
 
+            ' Integers that newer versions add shift the indices of the later ones by o.
+            Dim o As Integer = 0
+            If Version >= 123 Then .Write(UnknownIntegers(6)) : o = 1
             .Write(Me.NPCDialog)
             .Write(Me.Shop)
-            .Write(UnknownIntegers(6))
-            .Write(UnknownIntegers(7))
+            .Write(UnknownIntegers(6 + o))
+            .Write(UnknownIntegers(7 + o))
             .Write(Me.TaskStartMap)
             .Write(Me.TaskEndMap)
-            .Write(UnknownIntegers(8))
-            .Write(UnknownIntegers(9))
+            .Write(UnknownIntegers(8 + o))
+            .Write(UnknownIntegers(9 + o))
             .Write(Me.Skylord)
-            .Write(UnknownIntegers(10))
+            .Write(UnknownIntegers(10 + o))
             .Write(Me.Stash)
-            .Write(UnknownIntegers(11))
+            .Write(UnknownIntegers(11 + o))
             .Write(Me.ResetService)
-            .Write(UnknownIntegers(12))
-            .Write(UnknownIntegers(13))
-            .Write(UnknownIntegers(14))
-            .Write(UnknownIntegers(15))
+            .Write(UnknownIntegers(12 + o))
+            .Write(UnknownIntegers(13 + o))
+            .Write(UnknownIntegers(14 + o))
+            .Write(UnknownIntegers(15 + o))
             .Write(Me.Exchange)
             .Write(Me.Crafting)
+            If Version >= 130 Then .Write(UnknownIntegers(16 + o)) : o += 1
 
             .Write(SpecialMode1)
             .Write(SpecialMode2)
@@ -418,8 +422,15 @@ Class NPC
             .Write(SpecialMode4)
             .Write(SpecialMode5)
 
-            .Write(UnknownIntegers(16))
-            .Write(UnknownIntegers(17))
+            .Write(UnknownIntegers(16 + o))
+            .Write(UnknownIntegers(17 + o))
+            ' Read adds a seventh tail integer below 130 without taking it from the file.
+            If Version >= 123 Then
+                For i As Integer = 18 To 23
+                    .Write(UnknownIntegers(i + o))
+                Next
+                If Version >= 130 Then .Write(UnknownIntegers(24 + o))
+            End If
         End With
     End Sub
 End Class

@@ -86,6 +86,13 @@ Class UnknownList32
     End Sub
 
     Friend Overrides Sub Write()
+        With ElementFile.BinaryWriter
+            .Write(Me.ID)
+            Common.WriteString(ElementFile.BinaryWriter, 32, Name)
+            For Each value As Integer In UnknownIntegers
+                .Write(value)
+            Next
+        End With
     End Sub
 
 End Class
@@ -144,6 +151,22 @@ Class UnknownList33
     End Sub
 
     Friend Overrides Sub Write()
+        With ElementFile.BinaryWriter
+            .Write(Me.ID)
+            Common.WriteString(ElementFile.BinaryWriter, 32, Name)
+            .Write(DropPathID)
+            .Write(IconPathID)
+            .Write(UnknownIntegers(0))
+            .Write(UnknownIntegers(1))
+            For Each newItem As Item In Items
+                Common.WriteString(ElementFile.BinaryWriter, 16, newItem.Name)
+                .Write(newItem.IconPathID)
+            Next
+            .Write(SellPrice)
+            .Write(BuyPrice)
+            .Write(StackAmount)
+            .Write(CInt(TradeBehavior))
+        End With
     End Sub
 
 #Region "variables"
