@@ -16,10 +16,10 @@ Public Class BitMaskCheckboxesControl
     ''' Item i stands for bit 2^i: items 0 and 2 checked give 5. Bits beyond the item count are
     ''' ignored on set and lost on get.
     ''' </summary>
-    Property BitMask As Integer
+    Property BitMask As Long
         Get
-            Dim count As Integer = 1
-            Dim ret As Integer = 0
+            Dim count As Long = 1
+            Dim ret As Long = 0
 
             For i = 0 To CheckedListBox.Items.Count - 1
                 If CheckedListBox.GetItemCheckState(i) = CheckState.Checked Then ret += count
@@ -28,8 +28,8 @@ Public Class BitMaskCheckboxesControl
 
             Return ret
         End Get
-        Set(ByVal value As Integer)
-            Dim count As Integer = 1
+        Set(ByVal value As Long)
+            Dim count As Long = 1
 
             For i = 0 To CheckedListBox.Items.Count - 1
                 CheckedListBox.SetItemChecked(i, JadeEdit.Common.CheckBitMask(value, count))

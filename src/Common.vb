@@ -3,7 +3,7 @@ Imports System.Text
 
 Public Module Common
     'Checks the Value parameter if the specified Mask is ON (1) or OFF (0)
-    Function CheckBitMask(ByRef Value As Integer, ByVal Mask As Integer) As Boolean
+    Function CheckBitMask(ByRef Value As Long, ByVal Mask As Long) As Boolean
         Return (Value And Mask) > 0
     End Function
 

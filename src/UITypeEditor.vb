@@ -78,7 +78,7 @@ Namespace UITypeEditor
             Dim box As New BitMaskCheckboxesControl
 
             box.Contents = [Enum].GetNames(value.GetType)
-            box.BitMask = CInt(value)
+            box.BitMask = CLng(value)
             service.DropDownControl(box)
 
             Return [Enum].ToObject(value.GetType, box.BitMask)

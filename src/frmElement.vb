@@ -160,10 +160,8 @@ Public Class frmElement
             End If
         End If
 
-        ' An edit that leaves the value unchanged does not mark the file dirty.
-        If Not e.OldValue.Equals(e.ChangedItem.Value) Then
-            UnsavedChanges = True
-        End If
+        ' Every edit marks the file dirty: Mono's grid passes the new value as e.OldValue too.
+        UnsavedChanges = True
     End Sub
 
     Public Property UnsavedChanges() As Boolean

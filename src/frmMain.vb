@@ -28,7 +28,10 @@ Public Class frmMain
         Dim editor As Object
         Select Case kind
             Case 1
-                editor = New frmElement With {.Tag = New Element.ElementFile(filename)}
+                Dim data As New Element.ElementFile(filename)
+                ' A file that can't be read, or of an unsupported version, is left with no lists.
+                If data.ElementLists.Count = 0 Then Return Nothing
+                editor = New frmElement With {.Tag = data}
             Case 2
                 editor = New frmTask With {.Tag = New TaskFile(filename)}
             Case 3

@@ -87,6 +87,27 @@ Public Class ElementEditorTests
     End Sub
 
     <Fact>
+    Public Sub NPCMaskOf32FlagsAndCloneSurviveSave()
+        Dim data As Element.ElementFile = EmptyElementFile(_FileName)
+        Dim npc As Element.NPC = Add(Of Element.NPC)(data, 20, "Ferryman")
+        npc.SpecialMode1 = &H80000001UI
+        npc.ProfilePathID = 77
+        Dim editor As frmElement = Open(data, ListType.NPC)
+
+        EditWithEditor(editor, "SpecialMode1", Sub(c)
+                                                   Dim list As CheckedListBox = c.Controls.OfType(Of CheckedListBox).First()
+                                                   Assert.Equal({0, 31}, list.CheckedIndices.Cast(Of Integer))
+                                                   list.SetItemChecked(0, False)
+                                                   list.SetItemChecked(1, True)
+                                               End Sub)
+        editor.btnCloneItem.PerformClick()
+
+        Dim npcs As List(Of Element.NPC) = SaveAndReopen(editor, ListType.NPC).Cast(Of Element.NPC).ToList()
+        Assert.Equal({&H80000002UI, &H80000002UI}, npcs.Select(Function(n) CUInt(n.SpecialMode1)))
+        Assert.Equal({77, 77}, npcs.Select(Function(n) n.ProfilePathID))
+    End Sub
+
+    <Fact>
     Public Sub MoneyEditorJoinsGoldSilverAndCopper()
         Dim data As Element.ElementFile = EmptyElementFile(_FileName)
         Add(Of Element.Monster)(data, 30, "Crab").Money = 10203
@@ -128,7 +149,8 @@ Public Class ElementEditorTests
         Dim data As Element.ElementFile = EmptyElementFile(_FileName)
         Add(Of Element.Equipment)(data, 1, "Sabre")
         Dim editor As frmElement = Open(data, ListType.Equipment)
-        Assert.Equal({"Incorrect version", "Incorrect version"}, AnswerDialogs(Sub() EditInGrid(editor, "PathID3", 5), "OK", "OK"))
+        ' The setter refuses the value, so the grid sees no change and raises no event.
+        Assert.Equal({"Incorrect version"}, AnswerDialogs(Sub() EditInGrid(editor, "PathID3", 5), "OK"))
         editor.Close()
 
         ' A newer file keeps the layout of its version through save and reopen.

@@ -43,6 +43,18 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
+    Public Sub UnsupportedElementsVersionOpensNoEditor()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "elements.data")
+        File.WriteAllBytes(filename, {110, 0, 0, 0})
+        Dim main As frmMain = MainWindow()
+        Dim editor As Form = Nothing
+
+        Assert.Equal({"Unsupported elements.data version: v110"}, AnswerDialogs(Sub() editor = main.OpenDocument(filename, 1, False), "OK"))
+        Assert.Null(editor)
+        Assert.DoesNotContain(main.MdiChildren, Function(f) f.Text.Contains(filename))
+    End Sub
+
+    <Fact>
     Public Sub TasksShowTheirSubtasks()
         ' A task read from zeros ends with its subtask count; that gives the record's length.
         Dim zeros As New MemoryStream(New Byte(65535) {})

@@ -104,14 +104,13 @@ Friend Module TestHelpers
     End Sub
 
     ''' <summary>
-    ''' Sets a property of the element shown in the editor's grid, as the grid does, and raises the
-    ''' grid's PropertyValueChanged.
+    ''' Sets a property of the element shown in the editor's grid through the grid's own entry (its
+    ''' SetValue, in a class the toolkit keeps to itself), as typing into the grid does; the grid
+    ''' raises its PropertyValueChanged.
     ''' </summary>
     Friend Sub EditInGrid(ByVal editor As JadeEdit.frmElement, ByVal label As String, ByVal value As Object)
         Dim item As GridItem = GridItemOf(editor, label)
-        Dim old As Object = item.Value
-        item.PropertyDescriptor.SetValue(editor.PropertyGrid.SelectedObject, value)
-        Raise(editor, "PropertyGrid_PropertyValueChanged", New PropertyValueChangedEventArgs(item, old))
+        item.GetType.GetMethod("SetValue").Invoke(item, {value, Nothing})
     End Sub
 
     Friend Function GridItemOf(ByVal editor As JadeEdit.frmElement, ByVal label As String) As GridItem

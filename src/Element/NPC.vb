@@ -221,6 +221,7 @@ Class NPC
         NewElement.Title = Me.Title
         NewElement.Side = Me.Side
         NewElement.PathID = Me.PathID
+        NewElement.ProfilePathID = Me.ProfilePathID
         NewElement.Greeting = Me.Greeting
         NewElement.NPCDialog = Me.NPCDialog
         NewElement.Shop = Me.Shop
