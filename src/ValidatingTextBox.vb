@@ -1,6 +1,7 @@
 ''' <summary>
 ''' A TextBox that checks its own text: a whole number from ValidMinSize to ValidMaxSize
-''' (TypeInteger), or a length from ValidMinSize to ValidMaxSize characters (TypeString).
+''' (TypeInteger), or a length from ValidMinSize to ValidMaxSize characters (TypeString). A box
+''' that isn't enabled is valid.
 ''' </summary>
 Public Class ValidatingTextBox
     Inherits TextBox
@@ -25,6 +26,8 @@ Public Class ValidatingTextBox
     ''' </summary>
     Public ReadOnly Property InvalidReason As String
         Get
+            ' A box that isn't enabled holds nothing being edited.
+            If Not Enabled Then Return ""
             If ValidType = ValidateType.TypeInteger Then
                 Dim value As Integer
                 If Not Integer.TryParse(Text, value) Then Return "Must be a whole number."

@@ -125,11 +125,11 @@ Public Class frmContest
         chkIsCorrectAnswer.Enabled = True
         btnAddQuestion.Enabled = True
         btnDeleteQuestion.Enabled = True
-        ' Answer add, delete and move buttons stay disabled even when editing is unlocked.
+        ' The answer move buttons stay disabled even when editing is unlocked.
         btnAnswerMoveUp.Enabled = False
         btnAnswerMoveDown.Enabled = False
-        btnAddAnswer.Enabled = False
-        btnDeleteAnswer.Enabled = False
+        btnAddAnswer.Enabled = True
+        btnDeleteAnswer.Enabled = True
     End Sub
 
     Public Sub ClearAllControls()
@@ -227,6 +227,9 @@ Public Class frmContest
             End If
             Dim a As Contest.Answer = lstAnswers.SelectedItems(0).Tag
             Dim q As Contest.Question = lstQuestions.SelectedItems(0).Tag
+            ' The mark stays on its answer: bits above the deleted position move down one place.
+            Dim k As Integer = q.Answers.IndexOf(a)
+            q.CorrectAnswer = (q.CorrectAnswer And ((1 << k) - 1)) Or ((q.CorrectAnswer >> (k + 1)) << k)
             q.RemoveAnswer(a)
             lstAnswers.SelectedItems(0).Remove()
             UnsavedChanges = True

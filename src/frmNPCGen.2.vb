@@ -275,7 +275,7 @@ Partial Public Class frmNPCGen
         End If
     End Sub
 
-    Private Sub lstResourced_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstResourced_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstResourced.SelectedIndexChanged
         If (lstResourced.Items.Count > 0 And lstResourced.SelectedIndices.Count > 0) Then
             Dim tResource As Resource = lstResources.SelectedNode.Tag
             ' The list was filled in the same order as tResource.Resources, so a list index is

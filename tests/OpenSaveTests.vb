@@ -127,6 +127,31 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
+    Public Sub ContestAnswersAreAddedAndDeletedWithTheMarkOnItsAnswer()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "contest.data")
+        Dim data As New ContestFile
+        Dim question As New Contest.Question With {.Text = "Largest ocean?", .CorrectAnswer = 4}
+        For Each ocean In {"Atlantic", "Indian", "Pacific"}
+            question.AddAnswer(New Contest.Answer With {.Text = ocean})
+        Next
+        data.Questions.Add(question)
+        data.Save(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmContest = main.OpenDocument(filename, 4, False)
+        editor.lstQuestions.Items(0).Selected = True
+        editor.btnAddAnswer.PerformClick()
+        editor.lstAnswers.Items(0).Selected = True
+        editor.btnDeleteAnswer.PerformClick()
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Dim saved As Contest.Question = New ContestFile(filename).Questions(0)
+        Assert.Equal({"Indian", "Pacific", "New Answer"}, saved.Answers.Select(Function(a) a.Text))
+        Assert.Equal(2, saved.CorrectAnswer)
+    End Sub
+
+    <Fact>
     Public Sub CashShopItemSurvivesSaveAndReopen()
         Dim filename As String = IO.Path.Combine(ScratchFolder(), "gshop.data")
         Dim data As New GShopFile With {.header = New Byte(3) {}}
@@ -149,6 +174,35 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
+    Public Sub CashShopCategoriesAreRenamedButAnInvalidItemIsRefused()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "gshop.data")
+        Dim data As New GShopFile With {.header = New Byte(3) {}}
+        Dim category As New GShop.GShopCategory With {.Name = "Potions"}
+        category.SubCategories.Add("Healing")
+        data.GShopCategories.Add(category)
+        data.GShopItems.Add(New GShop.GShopItem With {.Name = "Tonic", .IconPath = "", .ItemID = 5})
+        data.Save(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmGShop = main.OpenDocument(filename, 5, False)
+        For Each entry In {(editor.lstItems.Nodes(0), "Tonics"), (editor.lstItems.Nodes(0).Nodes(0), "Restoring")}
+            editor.lstItems.SelectedNode = entry.Item1
+            editor.txtName.Text = entry.Item2
+            Assert.Empty(AnswerDialogs(Sub() editor.btnApplyChanges.PerformClick()))
+        Next
+        editor.lstItems.SelectedNode = editor.lstItems.Nodes(0).Nodes(0).Nodes(0)
+        editor.txtItemID.Text = "five"
+        Assert.Equal({"There are errors that must be fixed before applying changes."}, AnswerDialogs(Sub() editor.btnApplyChanges.PerformClick(), "OK"))
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Dim saved As New GShopFile(filename)
+        Assert.StartsWith("Tonics", saved.GShopCategories(0).Name)
+        Assert.StartsWith("Restoring", saved.GShopCategories(0).SubCategories(0))
+        Assert.Equal(5, saved.GShopItems(0).ItemID)
+    End Sub
+
+    <Fact>
     Public Sub NPCSpawnSurvivesSaveAndReopen()
         Dim filename As String = IO.Path.Combine(ScratchFolder(), "npcgen.data")
         Dim data As NPCGenFile = EmptyNPCGenFile(filename)
@@ -167,6 +221,28 @@ Public Class OpenSaveTests
         editor.Close()
 
         Assert.Equal(2.5F, New NPCGenFile(filename).Creatures(0).X)
+    End Sub
+
+    <Fact>
+    Public Sub NPCResourceEntrySurvivesSaveAndReopen()
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "npcgen.data")
+        Dim data As NPCGenFile = EmptyNPCGenFile(filename)
+        Dim resource As New NPCGen.Resource
+        resource.Resources.Add(New NPCGen.Resourced With {.ID = 300, .Respawn = 10, .Amount = 2})
+        data.Resources.Add(resource)
+        data.Write(filename)
+
+        Dim main As frmMain = MainWindow()
+        Dim editor As frmNPCGen = main.OpenDocument(filename, 6, False)
+        editor.tabNPCGen.SelectedTab = editor.TabPage2
+        editor.lstResources.SelectedNode = editor.lstResources.Nodes(0)
+        Assert.Equal({"300", "10", "2"}, {editor.Resourced_ID.Text, editor.Resourced_Respawn.Text, editor.Resourced_Amount.Text})
+        editor.Resourced_Amount.Text = "5"
+        editor.btnApplyChanges.PerformClick()
+        Raise(main, "menuSave_Click")
+        editor.Close()
+
+        Assert.Equal(5, New NPCGenFile(filename).Resources(0).Resources(0).Amount)
     End Sub
 
     <Fact>
