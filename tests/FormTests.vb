@@ -11,4 +11,12 @@ Public Class FormTests
             f.Dispose()
         Next
     End Sub
+
+    <Fact>
+    Public Sub ErrorDialogShowsItsWholeSentence()
+        Using dialog As New frmException
+            dialog.Show()
+            Assert.InRange(dialog.Label1.Right, 0, dialog.ClientSize.Width)
+        End Using
+    End Sub
 End Class
