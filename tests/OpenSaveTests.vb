@@ -153,13 +153,7 @@ Public Class OpenSaveTests
 
     <Fact>
     Public Sub CashShopItemSurvivesSaveAndReopen()
-        Dim filename As String = IO.Path.Combine(ScratchFolder(), "gshop.data")
-        Dim data As New GShopFile With {.header = New Byte(3) {}}
-        Dim category As New GShop.GShopCategory With {.Name = "Potions"}
-        category.SubCategories.Add("Healing")
-        data.GShopCategories.Add(category)
-        data.GShopItems.Add(New GShop.GShopItem With {.Name = "Tonic", .IconPath = "", .ItemID = 5})
-        data.Save(filename)
+        Dim filename As String = TonicShopFile()
 
         Dim main As frmMain = MainWindow()
         Dim editor As frmGShop = main.OpenDocument(filename, 5, False)
@@ -175,13 +169,7 @@ Public Class OpenSaveTests
 
     <Fact>
     Public Sub CashShopCategoriesAreRenamedButAnInvalidItemIsRefused()
-        Dim filename As String = IO.Path.Combine(ScratchFolder(), "gshop.data")
-        Dim data As New GShopFile With {.header = New Byte(3) {}}
-        Dim category As New GShop.GShopCategory With {.Name = "Potions"}
-        category.SubCategories.Add("Healing")
-        data.GShopCategories.Add(category)
-        data.GShopItems.Add(New GShop.GShopItem With {.Name = "Tonic", .IconPath = "", .ItemID = 5})
-        data.Save(filename)
+        Dim filename As String = TonicShopFile()
 
         Dim main As frmMain = MainWindow()
         Dim editor As frmGShop = main.OpenDocument(filename, 5, False)
@@ -290,6 +278,20 @@ Public Class OpenSaveTests
         Assert.StartsWith("New Item", saved.Name)
         Assert.Equal(1, saved.SubCategory)
     End Sub
+
+    ''' <summary>
+    ''' A cash shop file with one item, 5: Tonic, in the subcategory Healing of the category Potions.
+    ''' </summary>
+    Private Function TonicShopFile() As String
+        Dim filename As String = IO.Path.Combine(ScratchFolder(), "gshop.data")
+        Dim data As New GShopFile With {.header = New Byte(3) {}}
+        Dim category As New GShop.GShopCategory With {.Name = "Potions"}
+        category.SubCategories.Add("Healing")
+        data.GShopCategories.Add(category)
+        data.GShopItems.Add(New GShop.GShopItem With {.Name = "Tonic", .IconPath = "", .ItemID = 5})
+        data.Save(filename)
+        Return filename
+    End Function
 
     ''' <summary>
     ''' An elements file whose TaskEndMap list holds one item, 7: Harbor.
