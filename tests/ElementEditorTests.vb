@@ -71,9 +71,11 @@ Public Class ElementEditorTests
     End Sub
 
     <Fact>
-    Public Sub EnumEditorWritesTheCheckedMask()
+    Public Sub EnumEditorWritesTheCheckedMaskAndNPCCloneKeepsIt()
         Dim data As Element.ElementFile = EmptyElementFile(_FileName)
-        Add(Of Element.NPC)(data, 20, "Ferryman")
+        Dim npc As Element.NPC = Add(Of Element.NPC)(data, 20, "Ferryman")
+        npc.SpecialMode1 = &H80000001UI
+        npc.ProfilePathID = 77
         Dim editor As frmElement = Open(data, ListType.NPC)
 
         EditWithEditor(editor, "SpecialMode2", Sub(c)
@@ -82,18 +84,7 @@ Public Class ElementEditorTests
                                                    list.SetItemChecked(0, True)
                                                    list.SetItemChecked(2, True)
                                                End Sub)
-
-        Assert.Equal(CType(5, Element.NPC.ModeFlags2), DirectCast(SaveAndReopen(editor, ListType.NPC)(0), Element.NPC).SpecialMode2)
-    End Sub
-
-    <Fact>
-    Public Sub NPCMaskOf32FlagsAndCloneSurviveSave()
-        Dim data As Element.ElementFile = EmptyElementFile(_FileName)
-        Dim npc As Element.NPC = Add(Of Element.NPC)(data, 20, "Ferryman")
-        npc.SpecialMode1 = &H80000001UI
-        npc.ProfilePathID = 77
-        Dim editor As frmElement = Open(data, ListType.NPC)
-
+        ' A mask of 32 flags, the top bit included.
         EditWithEditor(editor, "SpecialMode1", Sub(c)
                                                    Dim list As CheckedListBox = c.Controls.OfType(Of CheckedListBox).First()
                                                    Assert.Equal({0, 31}, list.CheckedIndices.Cast(Of Integer))
@@ -103,6 +94,7 @@ Public Class ElementEditorTests
         editor.btnCloneItem.PerformClick()
 
         Dim npcs As List(Of Element.NPC) = SaveAndReopen(editor, ListType.NPC).Cast(Of Element.NPC).ToList()
+        Assert.Equal({5UI, 5UI}, npcs.Select(Function(n) CUInt(n.SpecialMode2)))
         Assert.Equal({&H80000002UI, &H80000002UI}, npcs.Select(Function(n) CUInt(n.SpecialMode1)))
         Assert.Equal({77, 77}, npcs.Select(Function(n) n.ProfilePathID))
     End Sub
