@@ -177,6 +177,7 @@ Public Class ElementEditorTests
         Dim data As Element.ElementFile = EmptyElementFile(_FileName)
         data.BinaryReader = New BinaryReader(New MemoryStream(New Byte(1023) {}), Text.Encoding.Unicode)
         data.NPCDialogs.Add(New Element.NPCDialogText(data) With {.ID = 50, .Name = "Greeting"})
+        data.NPCDialogs(0).SubDialogs.Add(New Element.NPCDialogText.SubDialog With {.Text = "Welcome"})
         data.BinaryReader = Nothing
         data.Save(_FileName)
         Dim editor As frmElement = MainWindow().OpenDocument(_FileName, 1, False)
@@ -185,9 +186,13 @@ Public Class ElementEditorTests
 
         editor.btnCloneItem.PerformClick()
         Assert.Equal(2, editor.lstItems.Items.Count)
+        ' The clone's sub-dialog edited in place, as the grid's collection editor does.
+        CType(editor.Tag, Element.ElementFile).NPCDialogs(1).SubDialogs(0).Text = "Farewell"
         editor.Save()
         editor.Close()
-        Assert.Equal({"Greeting", "Greeting"}, New Element.ElementFile(_FileName).NPCDialogs.Select(Function(d) d.Name))
+        Dim reopened As List(Of Element.NPCDialogText) = New Element.ElementFile(_FileName).NPCDialogs
+        Assert.Equal({"Greeting", "Greeting"}, reopened.Select(Function(d) d.Name))
+        Assert.Equal({"Welcome", "Farewell"}, reopened.Select(Function(d) d.SubDialogs(0).Text))
     End Sub
 
     <Fact>

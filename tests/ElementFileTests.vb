@@ -36,25 +36,49 @@ Public Class ElementFileTests
                 Try
                     item.Write()
                     If Not written.ToArray().SequenceEqual(read) Then faults.Add($"{name} v{file.Item1}: {written.Length} bytes written for {read.Length} read")
+                    ' Two exports stand side by side in the XML.
+                    Dim exported As New StringWriter
+                    data.XmlWriter = Xml.XmlWriter.Create(exported)
+                    data.XmlWriter.WriteStartElement("Elements")
+                    item.Export()
+                    item.Export()
+                    data.XmlWriter.Close()
+                    Dim document As New Xml.XmlDocument
+                    document.LoadXml(exported.ToString())
+                    If document.DocumentElement.ChildNodes.Count = 1 Then faults.Add($"{name} v{file.Item1}: export left open")
+                    ' A clone writes the same bytes as its source (TierFactionStats says it can't clone yet).
+                    If item.CanClone() And read.Length > 0 And name <> "TierFactionStats" Then
+                        written.SetLength(0)
+                        data.BinaryReader = Nothing
+                        For Each message In AnswerDialogs(Sub() item.Clone().Write())
+                            faults.Add($"{name} v{file.Item1} clone: {message}")
+                        Next
+                        If Not written.ToArray().SequenceEqual(read) Then faults.Add($"{name} v{file.Item1}: clone differs")
+                    End If
                 Catch ex As Exception
                     faults.Add($"{name} v{file.Item1}: {ex.GetType.Name}")
                 End Try
             Next
         Next
-        Assert.Empty(faults)
+        Assert.True(faults.Count = 0, String.Join(vbLf, faults))
     End Sub
 
     ''' <summary>
     ''' Words fed in place of distinct ones, by index: values that setters accept (Remedy's
-    ''' behaviour, a Skylord destination's level, a tier), and what the code writes on purpose
-    ''' (AddedAttribute's value count of its type, SocialCenter's -1 and 0 in the slots it skips).
+    ''' behaviour, a Skylord destination's level), NPC flags with the top bit, and what the code
+    ''' writes on purpose (AddedAttribute's value count of its type and no third value,
+    ''' SocialCenter's -1 and 0 in the slots it skips).
     ''' </summary>
     Private Function Fed(ByVal name As String) As Dictionary(Of Integer, Integer)
         Dim words As New Dictionary(Of Integer, Integer)
         Select Case name
             Case "Remedy" : words(25) = 1
-            Case "TierFactionStats" : words(22) = 1
-            Case "AddedAttribute" : words(18) = 1
+            Case "NPC"
+                ' Word 186 is SpecialMode3 from version 130 (185 from 123, 184 before): its top bit set.
+                For i As Integer = 184 To 186
+                    words(i) = Integer.MinValue
+                Next
+            Case "AddedAttribute" : words(18) = 1 : words(21) = 0
             Case "Skylord"
                 For i As Integer = 0 To 15
                     words(30 + 14 * i) = 1

@@ -43,7 +43,7 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
-    Public Sub UnsupportedElementsVersionOpensNoEditor()
+    Public Sub UnsupportedOrCutShortElementsFileOpensNoEditor()
         Dim filename As String = IO.Path.Combine(ScratchFolder(), "elements.data")
         File.WriteAllBytes(filename, {110, 0, 0, 0})
         Dim main As frmMain = MainWindow()
@@ -52,6 +52,11 @@ Public Class OpenSaveTests
         Assert.Equal({"Unsupported elements.data version: v110"}, AnswerDialogs(Sub() editor = main.OpenDocument(filename, 1, False), "OK"))
         Assert.Null(editor)
         Assert.DoesNotContain(main.MdiChildren, Function(f) f.Text.Contains(filename))
+
+        ' A file that ends after its version says why and opens no part of it.
+        File.WriteAllBytes(filename, {109, 0})
+        Assert.StartsWith("Uh oh!!" & vbNewLine, AnswerDialogs(Sub() editor = main.OpenDocument(filename, 1, False), "OK").Single())
+        Assert.Null(editor)
     End Sub
 
     <Fact>

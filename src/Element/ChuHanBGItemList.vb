@@ -10,7 +10,7 @@ Class ChuHanBGItemList : Inherits Element
     End Sub
     Friend Overrides Function Clone() As Element
         Dim MyClone = New ChuHanBGItemList(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
-        MyClone.UnknownIntegers = Me.UnknownIntegers
+        MyClone.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         Me.ElementList.Add(MyClone)
 
         Return MyClone

@@ -11,8 +11,8 @@ Class ChuHanBGRelated1 : Inherits Element
     Friend Overrides Function Clone() As Element
         Dim MyClone = New ChuHanBGRelated1(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
 
-        MyClone.UnknownIntegers = Me.UnknownIntegers
-        MyClone.UnknownFloats = Me.UnknownFloats
+        MyClone.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
+        MyClone.UnknownFloats = New List(Of Single)(Me.UnknownFloats)
 
         Me.ElementList.Add(MyClone)
 

@@ -11,7 +11,7 @@ Class ChuHanBGRelated2 : Inherits Element
     Friend Overrides Function Clone() As Element
         Dim MyClone = New ChuHanBGRelated2(Me.ElementFile) With {.ID = Me.ID, .Name = Me.Name}
 
-        MyClone.UnknownIntegers = Me.UnknownIntegers
+        MyClone.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
         Me.ElementList.Add(MyClone)
 

@@ -301,7 +301,7 @@ Namespace Element
             copy.RequiredWoodworkTech = Me.RequiredWoodworkTech
             copy.RequiredDevelopment = Me.RequiredDevelopment
             copy.Cooldown = Me.Cooldown
-            copy.UnknownIntegers = Me.UnknownIntegers
+            copy.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
             ' The copy is already added to the owning list here, so callers must not add it again.
             Me.ElementList.Add(copy)
             Return copy
@@ -350,7 +350,7 @@ Namespace Element
                 .WriteElementString("RequiredHuntingTech", RequiredHuntingTech)
                 .WriteElementString("RequiredFishingTech", RequiredFishingTech)
                 .WriteElementString("RequiredMiningTech", RequiredMiningTech)
-                .WriteElementString("RequriedTreasureTech", RequiredTreasureTech)
+                .WriteElementString("RequiredTreasureTech", RequiredTreasureTech)
                 .WriteElementString("RequiredDevelopment", RequiredDevelopment)
                 .WriteElementString("Cooldown", Cooldown)
 
@@ -360,6 +360,7 @@ Namespace Element
                 For i As Integer = 1 To UnknownIntegers.Count
                     .WriteElementString("Integer" & i, UnknownIntegers(i - 1))
                 Next
+                .WriteEndElement()
                 .WriteEndElement()
             End With
         End Sub

@@ -144,7 +144,7 @@ Namespace Element
             NewElement.StackAmount = Me.StackAmount
             NewElement.TradeBehavior = Me.TradeBehavior
             ' The unnamed values travel with the copy so that Write can emit them at their slots.
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -480,6 +480,7 @@ Namespace Element
             NewElement.BuyPrice = Me.BuyPrice
             NewElement.StackAmount = Me.StackAmount
             NewElement.TradeBehavior = Me.TradeBehavior
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -609,7 +610,7 @@ Namespace Element
             NewElement.Name = Me.Name
             ' The copy is given this record's UnknownIntegers value together with its ID and name,
             ' then added to ElementList.
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -671,7 +672,7 @@ Namespace Element
             Dim NewElement As New TransformGem(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -725,7 +726,7 @@ Namespace Element
             Dim NewElement As New TransformGemTraining(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -780,7 +781,7 @@ Namespace Element
             Dim NewElement As New TransformGem2(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -843,7 +844,7 @@ Namespace Element
             Dim NewElement As New UnknownList25(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -905,7 +906,7 @@ Namespace Element
             Dim NewElement As New UnknownList26(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -959,7 +960,7 @@ Namespace Element
             Dim NewElement As New UnknownList27(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -1013,7 +1014,7 @@ Namespace Element
             Dim NewElement As New UnknownList28(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -1245,7 +1246,7 @@ Namespace Element
             Dim NewElement As New UnknownList29(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement
@@ -1299,7 +1300,7 @@ Namespace Element
             Dim NewElement As New UnknownList30(Me.ElementFile)
             NewElement.ID = Me.ID
             NewElement.Name = Me.Name
-            NewElement.UnknownIntegers = Me.UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
             ElementList.Add(NewElement)
             Return NewElement

@@ -51,7 +51,13 @@ Namespace Element
             End Try
 
             ' First read the version number, which'll determine how many lists to read.
-            _version = BinaryReader.ReadInt16()
+            Try
+                _version = BinaryReader.ReadInt16()
+            Catch
+                ' A file too short for its version is released before the error goes on.
+                BinaryReader.Close()
+                Throw
+            End Try
 
             ' get the number of ListTypes for this file version to read in
             Dim ListCount As Integer = 106 ' I'd rather determine this algorithmically, but I don't know how to at this time.
@@ -105,9 +111,11 @@ Namespace Element
                     Next i
                 End If
             Catch ex As Exception
-                ' A failure partway keeps whatever lists and dialogs were already read, and the
-                ' stream is still closed below.
-                MsgBox("Uh oh!!")
+                ' A failure partway drops the lists and dialogs already read, so no editor opens a
+                ' part of the file to save over it, and the stream is still closed below.
+                MsgBox("Uh oh!!" & vbNewLine & ex.Message)
+                ElementLists.Clear()
+                NPCDialogs.Clear()
             End Try
 
             BinaryReader.Close()
@@ -133,26 +141,29 @@ Namespace Element
                 Exit Sub
             End Try
 
-            ' Write data to the file
-            BinaryWriter.Write(CType(_version, Int16))
+            Try
+                ' Write data to the file
+                BinaryWriter.Write(CType(_version, Int16))
 
-            Dim lst As ElementList
-            ' Write order must mirror the read order in New: version, every list in ListType
-            ' order, the dialog count as Int32, then the dialogs.
-            For Each lst In ElementLists
-                lst.Write()
-            Next
+                Dim lst As ElementList
+                ' Write order must mirror the read order in New: version, every list in ListType
+                ' order, the dialog count as Int32, then the dialogs.
+                For Each lst In ElementLists
+                    lst.Write()
+                Next
 
-            BinaryWriter.Write(NPCDialogs.Count)
-            Dim dialog As NPCDialogText
-            For Each dialog In NPCDialogs
-                dialog.Write()
-            Next
-
-            BinaryWriter.Close()
-            FileStream.Close()
-            BinaryWriter = Nothing
-            FileStream = Nothing
+                BinaryWriter.Write(NPCDialogs.Count)
+                Dim dialog As NPCDialogText
+                For Each dialog In NPCDialogs
+                    dialog.Write()
+                Next
+            Finally
+                ' A write that throws still releases the file.
+                BinaryWriter.Close()
+                FileStream.Close()
+                BinaryWriter = Nothing
+                FileStream = Nothing
+            End Try
 
         End Sub
 

@@ -274,14 +274,14 @@ Namespace Element
                 E.ItemCount1Chance = .ItemCount1Chance
                 E.ItemCount2 = .ItemCount2
                 E.ItemCount2Chance = .ItemCount2Chance
-                E.RequiredTasks = .RequiredTasks
+                E.RequiredTasks = CType(.RequiredTasks.Clone(), Integer())
                 E.Uninterruptable = .Uninterruptable
                 E.SummonMonster = .SummonMonster
                 E.SummonMonsterChance = .SummonMonsterChance
                 E.SummonMonsterQty = .SummonMonsterQty
                 E.NoDespawn = .NoDespawn
                 E.AIPolicy = .AIPolicy
-                E.UnknownIntegers = .UnknownIntegers
+                E.UnknownIntegers = New List(Of Integer)(.UnknownIntegers)
                 MyBase.ElementList.Add(E)
                 Return E
             End With
@@ -500,7 +500,7 @@ Namespace Element
                 Dim E As New UnknownList12(.ElementFile)
                 E.ID = .ID
                 E.Name = .Name
-                E.UnknownIntegers = .UnknownIntegers
+                E.UnknownIntegers = New List(Of Integer)(.UnknownIntegers)
                 ElementList.Add(E)
                 Return E
             End With
@@ -580,7 +580,7 @@ Namespace Element
                 E.BuyPrice = .BuyPrice
                 E.StackAmount = .StackAmount
                 E.TradeBehavior = .TradeBehavior
-                E.UnknownIntegers = .UnknownIntegers
+                E.UnknownIntegers = New List(Of Integer)(.UnknownIntegers)
                 MyBase.ElementList.Add(E)
                 Return E
             End With
@@ -867,7 +867,7 @@ Namespace Element
                 Dim E As New UnknownList13(.ElementFile)
                 E.ID = .ID
                 E.Name = .Name
-                E.UnknownIntegers = .UnknownIntegers
+                E.UnknownIntegers = New List(Of Integer)(.UnknownIntegers)
                 ElementList.Add(E)
                 Return E
             End With
@@ -925,7 +925,7 @@ Namespace Element
                 Dim E As New UnknownList14(.ElementFile)
                 E.ID = .ID
                 E.Name = .Name
-                E.UnknownIntegers = .UnknownIntegers
+                E.UnknownIntegers = New List(Of Integer)(.UnknownIntegers)
                 ElementList.Add(E)
                 Return E
             End With
@@ -1191,7 +1191,7 @@ Namespace Element
                 E.BuyPrice = .BuyPrice
                 E.StackAmount = .StackAmount
                 E.TradeBehavior = .TradeBehavior
-                E.UnknownIntegers = .UnknownIntegers
+                E.UnknownIntegers = New List(Of Integer)(.UnknownIntegers)
                 MyBase.ElementList.Add(E)
                 Return E
             End With

@@ -185,7 +185,7 @@ Namespace Element
             NewElement.StackAmount = StackAmount
             NewElement.TradeBehavior = TradeBehavior
 
-            NewElement.UnknownIntegers = UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
             ElementList.Add(NewElement)
 
@@ -724,7 +724,7 @@ Namespace Element
             NewElement.BuyPrice = BuyPrice
             NewElement.StackAmount = StackAmount
             NewElement.TradeBehavior = TradeBehavior
-            NewElement.UnknownIntegers = UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
             ElementList.Add(NewElement)
 
             Return NewElement
@@ -1113,7 +1113,7 @@ Namespace Element
 
             End If
 
-            NewElement.UnknownIntegers = UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
             ElementList.Add(NewElement)
 
             Return NewElement
@@ -1260,7 +1260,7 @@ Namespace Element
             NewElement.LastFaction = LastFaction
             NewElement.LastLastFaction = LastLastFaction
             NewElement.LastLastLastFaction = LastLastLastFaction
-            NewElement.UnknownIntegers = UnknownIntegers
+            NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
             ElementList.Add(NewElement)
 
             Return NewElement
@@ -1348,8 +1348,8 @@ Namespace Element
             NewElement.DropPathID = DropPathID
             NewElement.IconPathID = IconPathID
 
-            NewElement.UnknownFloats = UnknownFloats
-            NewElement.UnknownIntegers = UnknownIntegers
+            NewElement.UnknownFloats = New List(Of Single)(UnknownFloats)
+            NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
             ElementList.Add(NewElement)
 
             Return NewElement

@@ -31,7 +31,7 @@ Class Equipment
         newEquipment.GearSlot = GearSlot
         newEquipment.PathID1 = PathID1
         newEquipment.PathID2 = PathID2
-        If Me.Version >= 130 Then
+        If Me.Version >= 123 Then
             newEquipment.PathID3 = PathID3
             newEquipment.PathID4 = PathID4
             newEquipment.PathID5 = PathID5
@@ -48,7 +48,7 @@ Class Equipment
         newEquipment.RequiredLastFaction = RequiredLastFaction
         newEquipment.RequiredLastLastFaction = RequiredLastLastFaction
         newEquipment.RequiredLastLastLastFaction = RequiredLastLastLastFaction
-        If Me.Version >= 130 Then
+        If Me.Version >= 123 Then
             newEquipment.RequiredRace = RequiredRace
         End If
         newEquipment.RequiredTier = RequiredTier
@@ -108,7 +108,7 @@ Class Equipment
         newEquipment.StackAmount = StackAmount
         newEquipment.TradeBehavior = TradeBehavior
         'UnknownIntegers(s)
-        newEquipment.UnknownIntegers = UnknownIntegers
+        newEquipment.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
 
         ElementList.Add(newEquipment)

@@ -52,7 +52,7 @@ Class Exchange : Inherits Element
 
         ' The clone is appended to the element list this record belongs to.
         Me.ElementList.Add(MyClone)
-        MyClone.UnknownIntegers = Me.UnknownIntegers
+        MyClone.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
         Return MyClone
     End Function

@@ -66,13 +66,12 @@ Class Lottery : Inherits ElementItem
             NewI.IconPathID = Items(i - 1).IconPathID
             NewL.Items(i - 1) = NewI
         Next
-        NewL._Items = _Items
 
         NewL.SellPrice = SellPrice
         NewL.BuyPrice = BuyPrice
         NewL.StackAmount = StackAmount
         NewL.TradeBehavior = TradeBehavior
-        NewL.UnknownIntegers = UnknownIntegers
+        NewL.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
         ' The clone is added to ElementList here, so calling Clone always grows the list by one.
         ElementList.Add(NewL)
@@ -260,7 +259,7 @@ Class TitleAttribute : Inherits Element
         NewElement.Name = Name
         NewElement.Title = Title
         NewElement.AddedAttribute = AddedAttribute
-        NewElement.UnknownIntegers = UnknownIntegers
+        NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
         ElementList.Add(NewElement)
         Return NewElement
@@ -680,7 +679,7 @@ Class UnknownList20 : Inherits Element
         Dim NewL As New UnknownList20(ElementFile)
         NewL.ID = ID
         NewL.Name = Name
-        NewL.UnknownIntegers = UnknownIntegers
+        NewL.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
         ElementList.Add(NewL)
         Return NewL
@@ -768,8 +767,8 @@ Class Esper : Inherits ElementItem
         NewE.BuyPrice = BuyPrice
         NewE.StackAmount = StackAmount
         NewE.TradeBehavior = TradeBehavior
-        NewE.UnknownFloats = UnknownFloats
-        NewE.UnknownIntegers = UnknownIntegers
+        NewE.UnknownFloats = New List(Of Single)(UnknownFloats)
+        NewE.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
         ElementList.Add(NewE)
         Return NewE
@@ -1148,7 +1147,7 @@ Class EsperEnergy : Inherits ElementItem
         NewEE.BuyPrice = BuyPrice
         NewEE.StackAmount = StackAmount
         NewEE.TradeBehavior = TradeBehavior
-        NewEE.UnknownIntegers = UnknownIntegers
+        NewEE.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
         ElementList.Add(NewEE)
         Return NewEE

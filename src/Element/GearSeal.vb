@@ -18,9 +18,10 @@ Class GearSeal : Inherits ElementItem
     Friend Overrides Function Clone() As Element
         Dim MyClone = New GearSeal(Me.ElementFile) With {
             .ID = Me.ID, .Name = Me.Name, .DropPathID = Me.DropPathID, .IconPathID = Me.IconPathID, .RequiredGearSlot = Me.RequiredGearSlot,
-            .RequiredGearLevel = Me.RequiredGearLevel, .SealElement = Me.SealElement, .SealLevel = Me.SealLevel}
-        MyClone.AddedAttributes = Me.AddedAttributes
-        MyClone.UnknownFloats = Me.UnknownFloats
+            .RequiredGearLevel = Me.RequiredGearLevel, .SealElement = Me.SealElement, .SealLevel = Me.SealLevel, .SellPrice = Me.SellPrice,
+            .BuyPrice = Me.BuyPrice, .StackAmount = Me.StackAmount, .TradeBehavior = Me.TradeBehavior}
+        MyClone.AddedAttributes = CType(Me.AddedAttributes.Clone(), Integer())
+        MyClone.UnknownFloats = New List(Of Single)(Me.UnknownFloats)
 
         Me.ElementList.Add(MyClone)
 

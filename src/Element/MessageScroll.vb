@@ -14,7 +14,7 @@ Class MessageScroll : Inherits ElementItem
             .ID = Me.ID, .Name = Me.Name, .DropPathID = Me.DropPathID, .IconPathID = Me.IconPathID, .SellPrice = Me.SellPrice,
         .BuyPrice = Me.BuyPrice, .StackAmount = Me.StackAmount, .TradeBehavior = Me.TradeBehavior}
 
-        MyClone.UnknownIntegers = Me.UnknownIntegers
+        MyClone.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         Me.ElementList.Add(MyClone)
 
         Return MyClone

@@ -72,8 +72,8 @@ Friend Class Monster : Inherits Element
       E.DropTable2 = DropTable2
       E.DropTable2Chance = DropTable2Chance
     End If
-    E.UnknownIntegers = UnknownIntegers
-    E.UnknownFloats = UnknownFloats
+    E.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
+    E.UnknownFloats = New List(Of Single)(UnknownFloats)
     ElementList.Add(E)
     Return E
   End Function

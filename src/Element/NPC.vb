@@ -237,8 +237,8 @@ Class NPC
         NewElement.SpecialMode3 = Me.SpecialMode3
         NewElement.SpecialMode4 = Me.SpecialMode4
         NewElement.SpecialMode5 = Me.SpecialMode5
-        NewElement.UnknownIntegers = Me.UnknownIntegers
-        NewElement.UnknownFloats = Me.UnknownFloats
+        NewElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
+        NewElement.UnknownFloats = New List(Of Single)(Me.UnknownFloats)
         'Add to list
         Me.ElementList.Add(NewElement)
         Return NewElement
@@ -344,12 +344,13 @@ Class NPC
             ' Files from version 130 have one more integer after Crafting.
             If Me.Version >= 130 Then Me.UnknownIntegers.Add(.ReadInt32())
 
-            ' The flag fields are read unsigned to match the UInteger enums.
+            ' The first two flag fields are read unsigned to match the UInteger enums; the other
+            ' three are Integer properties, read signed so a set top bit fits.
             Me.SpecialMode1 = .ReadUInt32()
             Me.SpecialMode2 = .ReadUInt32()
-            Me.SpecialMode3 = .ReadUInt32()
-            Me.SpecialMode4 = .ReadUInt32()
-            Me.SpecialMode5 = .ReadUInt32()
+            Me.SpecialMode3 = .ReadInt32()
+            Me.SpecialMode4 = .ReadInt32()
+            Me.SpecialMode5 = .ReadInt32()
 
             'Unknown Integers
             Me.UnknownIntegers.Add(.ReadInt32())

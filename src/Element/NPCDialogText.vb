@@ -30,7 +30,13 @@ Class NPCDialogText
         Dim NPCD As New NPCDialogText(ElementFile)
         NPCD.ID = Me.ID
         NPCD.Name = Me.Name
-        NPCD.SubDialogs = Me.SubDialogs
+        For Each oSubDialog As SubDialog In Me.SubDialogs
+            Dim newSubDialog As New SubDialog With {.ID = oSubDialog.ID, .Unknown = oSubDialog.Unknown, .Text = oSubDialog.Text}
+            For Each oResponse As Response In oSubDialog.Responses
+                newSubDialog.Responses.Add(New Response With {.ActionType = oResponse.ActionType, .Text = oResponse.Text, .Action = oResponse.Action})
+            Next
+            NPCD.SubDialogs.Add(newSubDialog)
+        Next
         Me.ElementFile.NPCDialogs.Add(NPCD)
         Return NPCD
     End Function

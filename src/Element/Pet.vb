@@ -39,8 +39,8 @@ Friend Class Pet
         NewElement.BuyPrice = BuyPrice
         NewElement.StackAmount = StackAmount
         NewElement.TradeBehavior = TradeBehavior
-        NewElement.UnknownFloats = UnknownFloats
-        NewElement.UnknownIntegers = UnknownIntegers
+        NewElement.UnknownFloats = New List(Of Single)(UnknownFloats)
+        NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
         ElementList.Add(NewElement)
 

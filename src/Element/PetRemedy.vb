@@ -26,7 +26,7 @@ Friend Class PetRemedy
         NewElement.BuyPrice = BuyPrice
         NewElement.StackAmount = StackAmount
         NewElement.TradeBehavior = TradeBehavior
-        NewElement.UnknownIntegers = UnknownIntegers
+        NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
         ElementList.Add(NewElement)
 

@@ -157,6 +157,7 @@ Friend Class Remedy
         Writer.WriteElementString("Name", Me.Name)
         Writer.WriteElementString("DropPathID", Me.DropPathID)
         Writer.WriteElementString("IconPathID", Me.IconPathID)
+        Writer.WriteElementString("Cooldown", Me.Cooldown)
         Writer.WriteElementString("RequiredLevel", Me.RequiredLevel)
         Writer.WriteElementString("Behavior", Me.Behavior)
         Writer.WriteElementString("Health1", Me.Health1)
@@ -294,11 +295,17 @@ Friend Class Remedy
         e.Spirit2 = Me.Spirit2
         e.Spirit3 = Me.Spirit3
         e.Spirit4 = Me.Spirit4
+        If Me.Version >= 137 Then
+            e.Vigor1 = Me.Vigor1
+            e.Vigor2 = Me.Vigor2
+            e.Vigor3 = Me.Vigor3
+            e.Vigor4 = Me.Vigor4
+        End If
         e.SellPrice = Me.SellPrice
         e.BuyPrice = Me.BuyPrice
         e.StackAmount = Me.StackAmount
         e.TradeBehavior = Me.TradeBehavior
-        e.UnknownIntegers = Me.UnknownIntegers
+        e.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         Me.ElementList.Add(e)
         Return e
     End Function
@@ -665,7 +672,7 @@ Friend Class Material
         e.BuyPrice = Me.BuyPrice
         e.StackAmount = Me.StackAmount
         e.TradeBehavior = Me.TradeBehavior
-        e.UnknownIntegers = Me.UnknownIntegers
+        e.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         Me.ElementList.Add(e)
         Return e
     End Function

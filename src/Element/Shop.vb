@@ -33,7 +33,7 @@ Friend Class Shop : Inherits Element
             newElement.Tabs(i - 1) = newTab
         Next i
 
-        newElement.UnknownIntegers = Me.UnknownIntegers
+        newElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         ' The clone keeps the source ID and joins the same list, so two records share that ID
         ' until one is changed.
         Me.ElementList.Add(newElement)

@@ -33,7 +33,7 @@ Friend Class Skylord : Inherits Element
             newElement.Destinations(i - 1) = newDestination
         Next i
 
-        newElement.UnknownIntegers = Me.UnknownIntegers
+        newElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         ' The clone keeps the source ID, so two records share that ID until one is edited.
         Me.ElementList.Add(newElement)
 

@@ -65,6 +65,7 @@ Friend Class TaskActivatingItem
         ItemClone.BuyPrice = BuyPrice
         ItemClone.StackAmount = StackAmount
         ItemClone.TradeBehavior = TradeBehavior
+        ItemClone.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
 
         Me.ElementList.Add(ItemClone)
         Return ItemClone

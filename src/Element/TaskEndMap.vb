@@ -17,7 +17,7 @@ Friend Class TaskEndMap : Inherits Element
         newElement.ID = Me.ID
         newElement.Name = Me.Name
         ' The clone keeps the source ID, so two records share that ID until one is edited.
-        newElement.Tasks = Me.Tasks
+        newElement.Tasks = CType(Me.Tasks.Clone(), Integer())
         Me.ElementList.Add(newElement)
 
         Return newElement

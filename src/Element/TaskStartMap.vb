@@ -15,8 +15,8 @@ Friend Class TaskStartMap : Inherits Element
         Dim newElement As New TaskStartMap(ElementFile)
         newElement.ID = Me.ID
         newElement.Name = Me.Name
-        newElement.Tasks = Me.Tasks
-        newElement.UnknownIntegers = Me.UnknownIntegers
+        newElement.Tasks = CType(Me.Tasks.Clone(), Integer())
+        newElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         ' The clone keeps the source ID, so two records share that ID until one is edited.
         Me.ElementList.Add(newElement)
 

@@ -153,9 +153,8 @@ Friend Class TierFactionStats
             Me.UnknownIntegers.Add(.ReadInt32)
             Me.RequiredLevel = .ReadInt32
             Me.RequiredFaction = .ReadInt32
-            ' Tier goes through the property, so a file value above 5 shows a message and leaves
-            ' the field at its previous value.
-            Me.RequiredTier = .ReadInt32
+            ' Tier is kept as the file holds it; only edits go through the property's limit.
+            Me._RequiredTier = .ReadInt32
 
             Me.BaseHealth = .ReadInt32
             Me.BaseSpirit = .ReadInt32

@@ -215,7 +215,7 @@ Class DeathProtector
         NewDeathProtector.Name = Name
         NewDeathProtector.DropPathID = DropPathID
         NewDeathProtector.IconPathID = IconPathID
-        NewDeathProtector.UnknownIntegers = UnknownIntegers
+        NewDeathProtector.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
         NewDeathProtector.SellPrice = SellPrice
         NewDeathProtector.BuyPrice = BuyPrice
         NewDeathProtector.StackAmount = StackAmount
@@ -308,8 +308,8 @@ Class PortalCharm
         NewPortalCharm.BuyPrice = BuyPrice
         NewPortalCharm.StackAmount = StackAmount
         NewPortalCharm.TradeBehavior = TradeBehavior
-        NewPortalCharm.UnknownIntegers = UnknownIntegers
-        NewPortalCharm.UnknownFloats = UnknownFloats
+        NewPortalCharm.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
+        NewPortalCharm.UnknownFloats = New List(Of Single)(UnknownFloats)
 
         ElementList.Add(NewPortalCharm)
 

@@ -15,7 +15,7 @@ Friend Class UnknownList21
 
         NewElement.ID = ID
         NewElement.Name = Name
-        NewElement.UnknownIntegers = UnknownIntegers
+        NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
         ElementList.Add(NewElement)
 
         Return NewElement

@@ -13,7 +13,7 @@ Friend Class UnknownList5 : Inherits Element
         Dim newElement As New UnknownList5(ElementFile)
         newElement.ID = Me.ID
         newElement.Name = Me.Name
-        newElement.UnknownIntegers = Me.UnknownIntegers
+        newElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         ' The clone keeps the source ID, so two records share that ID until one is edited.
         Me.ElementList.Add(newElement)
 

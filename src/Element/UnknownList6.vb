@@ -14,7 +14,7 @@ Friend Class UnknownList6 : Inherits Element
         Dim newElement As New UnknownList6(ElementFile)
         newElement.ID = Me.ID
         newElement.Name = Me.Name
-        newElement.UnknownIntegers = Me.UnknownIntegers
+        newElement.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         ' The clone keeps the source ID, so two records share that ID until one is changed.
         Me.ElementList.Add(newElement)
 

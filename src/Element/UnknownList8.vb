@@ -22,7 +22,7 @@ Namespace Element
             Dim copy As New UnknownList8(Me.ElementFile)
             copy.ID = Me.ID
             copy.Name = Me.Name
-            copy.UnknownIntegers = Me.UnknownIntegers
+            copy.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
             Me.ElementList.Add(copy)
             Return copy
         End Function
@@ -41,6 +41,7 @@ Namespace Element
                 For i As Integer = 1 To 32
                     .WriteElementString("Integer" & i, UnknownIntegers(i - 1))
                 Next
+                .WriteEndElement()
                 .WriteEndElement()
             End With
         End Sub

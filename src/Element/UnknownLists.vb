@@ -12,7 +12,7 @@ Class UnknownList15
     Friend Overrides Function Clone() As Element
         Dim F As New UnknownList15(ElementFile) With {.ID = ID, .Name = Name, .DropPathID = DropPathID, .IconPathID = IconPathID,
                                                       .SellPrice = SellPrice, .BuyPrice = BuyPrice, .StackAmount = StackAmount, .TradeBehavior = TradeBehavior,
-                                                      .UnknownIntegers = UnknownIntegers}
+                                                      .UnknownIntegers = New List(Of Integer)(UnknownIntegers)}
         ' Clone registers the copy in ElementList itself, so a caller must not add the returned
         ' entry a second time.
         ElementList.Add(F)
@@ -151,7 +151,7 @@ Class CraftRecipe
         _ListType = ListType.CraftRecipe
     End Sub
     Friend Overrides Function Clone() As Element
-        Dim F As New CraftRecipe(ElementFile) With {.ID = ID, .Name = Name, .DropPathID = DropPathID, .IconPathID = IconPathID, .CraftingID = CraftingID,
+        Dim F As New CraftRecipe(ElementFile) With {.ID = ID, .Type = [Type], .SubType = SubType, .Name = Name, .DropPathID = DropPathID, .IconPathID = IconPathID, .CraftingID = CraftingID,
                                                     .SellPrice = SellPrice, .BuyPrice = BuyPrice, .StackAmount = StackAmount, .TradeBehavior = TradeBehavior}
         ' The copy is already in ElementList when returned.
         ElementList.Add(F)
@@ -254,7 +254,7 @@ Class EquipmentSet
         ' Both 12-slot arrays are new and are filled element by element below, so the copy's
         ' tables are independent of this entry's.
         Dim F As New EquipmentSet(ElementFile) With {.ID = ID, .Name = Name, .SetSize = SetSize, ._SetAddedAttribute = New Integer(11) {},
-                                                     ._SetEquipment = New Integer(11) {}, .UnknownIntegers = UnknownIntegers}
+                                                     ._SetEquipment = New Integer(11) {}, .UnknownIntegers = New List(Of Integer)(UnknownIntegers)}
         For i = 1 To 12
             F._SetAddedAttribute(i - 1) = _SetAddedAttribute(i - 1)
         Next
@@ -451,7 +451,7 @@ Class UnknownList16
         _ListType = ListType.UnknownList16
     End Sub
     Friend Overrides Function Clone() As Element
-        Dim F As New UnknownList16(ElementFile) With {.ID = ID, .Name = Name, .UnknownIntegers = UnknownIntegers}
+        Dim F As New UnknownList16(ElementFile) With {.ID = ID, .Name = Name, .UnknownIntegers = New List(Of Integer)(UnknownIntegers)}
         ElementList.Add(F)
         Return F
     End Function
@@ -494,7 +494,7 @@ Class UnknownList17
         _ListType = ListType.UnknownList17
     End Sub
     Friend Overrides Function Clone() As Element
-        Dim F As New UnknownList17(ElementFile) With {.ID = ID, .Name = Name, .UnknownIntegers = UnknownIntegers}
+        Dim F As New UnknownList17(ElementFile) With {.ID = ID, .Name = Name, .UnknownIntegers = New List(Of Integer)(UnknownIntegers)}
         ElementList.Add(F)
         Return F
     End Function
@@ -536,7 +536,7 @@ Class UnknownList18
         _ListType = ListType.UnknownList18
     End Sub
     Friend Overrides Function Clone() As Element
-        Dim F As New UnknownList18(ElementFile) With {.ID = ID, .Name = Name, .UnknownIntegers = UnknownIntegers}
+        Dim F As New UnknownList18(ElementFile) With {.ID = ID, .Name = Name, .UnknownIntegers = New List(Of Integer)(UnknownIntegers)}
         ElementList.Add(F)
         Return F
     End Function
@@ -581,7 +581,7 @@ Class BuffItem
         Dim F As New BuffItem(ElementFile) With {.ID = ID, .Name = Name, .DropPathID = DropPathID, .IconPathID = IconPathID,
                                                  .RequiredLevel = RequiredLevel, .BuffID = BuffID, .BuffStrength = BuffStrength, .BattlefieldOnly = BattlefieldOnly,
                                                  .MultipleUse = MultipleUse, .SellPrice = SellPrice, .BuyPrice = BuyPrice, .StackAmount = StackAmount, .TradeBehavior = TradeBehavior,
-                                                 .UnknownIntegers = UnknownIntegers}
+                                                 .UnknownIntegers = New List(Of Integer)(UnknownIntegers)}
         ElementList.Add(F)
         Return F
     End Function
@@ -716,7 +716,7 @@ Class Mount
         F.BuyPrice = BuyPrice
         F.StackAmount = StackAmount
         F.TradeBehavior = TradeBehavior
-        F.UnknownIntegers = UnknownIntegers
+        F.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
         ' The copy is already in ElementList when returned, after all its fields are set.
         ElementList.Add(F)
         Return F

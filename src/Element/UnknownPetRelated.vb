@@ -22,7 +22,7 @@ Friend Class UnknownPetRelated
         NewElement.BuyPrice = BuyPrice
         NewElement.StackAmount = StackAmount
         NewElement.TradeBehavior = TradeBehavior
-        NewElement.UnknownIntegers = UnknownIntegers
+        NewElement.UnknownIntegers = New List(Of Integer)(UnknownIntegers)
 
         ElementList.Add(NewElement)
 

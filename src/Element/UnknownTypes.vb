@@ -18,7 +18,7 @@ Class UnknownList31
         Dim E As New UnknownList31(ElementFile)
         E.ID = Me.ID
         E.Name = Me.Name
-        E.UnknownIntegers = Me.UnknownIntegers
+        E.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         Me.ElementList.Add(E)
         Return E
     End Function

@@ -23,7 +23,7 @@ Class YuanCrystal
         E.BuyPrice = Me.BuyPrice
         E.StackAmount = Me.StackAmount
         E.TradeBehavior = Me.TradeBehavior
-        E.UnknownIntegers = Me.UnknownIntegers
+        E.UnknownIntegers = New List(Of Integer)(Me.UnknownIntegers)
         'makes sure that the yuan crystal gets added to the general file again upon cloning
         Me.ElementList.Add(E)
         Return E
