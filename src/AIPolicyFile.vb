@@ -20,8 +20,14 @@ Public Class AIPolicyFile
         End Try
 
         ' Header: int32 signature, then int32 controller count.
-        Signature = br.ReadInt32()
-        numActionControllers = br.ReadInt32()
+        Try
+            Signature = br.ReadInt32()
+            numActionControllers = br.ReadInt32()
+        Catch
+            ' A file cut short is released before the error goes on.
+            br.Close()
+            Throw
+        End Try
         ' A failed controller ends the loop; those read before it are kept, so a later Save writes
         ' a smaller count.
         For i = 1 To numActionControllers

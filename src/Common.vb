@@ -36,11 +36,11 @@ Public Module Common
     End Function
 
     Sub WriteString(ByRef bw As IO.BinaryWriter, ByVal length As Integer, ByVal value As String)
-        ' PadRight never truncates, so a longer value is written whole. Each char goes through the
-        ' writer's encoding, so 16 characters under UTF-16 take 32 bytes.
+        ' Exactly length characters are written: a longer value is cut there. Each char goes
+        ' through the writer's encoding, so 16 characters under UTF-16 take 32 bytes.
         value = value.PadRight(length, Chr(0))
 
-        For i = 0 To value.Length - 1
+        For i = 0 To length - 1
             bw.Write(value(i))
         Next
     End Sub

@@ -25,18 +25,24 @@ Public Class GShopFile
             Exit Sub
         End Try
 
-        ' Stored untouched and written back first by Save.
-        header = br.ReadBytes(4)
-        Dim iNumGShopItems As Integer = br.ReadInt32
-        For iIndex As Integer = 1 To iNumGShopItems
-            Dim GShopItem As New GShop.GShopItem(br)
-            GShopItems.Add(GShopItem)
-        Next
-        Dim iNumCategories As Integer = br.ReadInt32
-        For iIndex As Integer = 1 To iNumCategories
-            Dim GShopCategory As New GShop.GShopCategory(br)
-            GShopCategories.Add(GShopCategory)
-        Next
+        Try
+            ' Stored untouched and written back first by Save.
+            header = br.ReadBytes(4)
+            Dim iNumGShopItems As Integer = br.ReadInt32
+            For iIndex As Integer = 1 To iNumGShopItems
+                Dim GShopItem As New GShop.GShopItem(br)
+                GShopItems.Add(GShopItem)
+            Next
+            Dim iNumCategories As Integer = br.ReadInt32
+            For iIndex As Integer = 1 To iNumCategories
+                Dim GShopCategory As New GShop.GShopCategory(br)
+                GShopCategories.Add(GShopCategory)
+            Next
+        Catch
+            ' A file cut short is released before the error goes on.
+            br.Close()
+            Throw
+        End Try
 
         br.Close()
         fh.Close()
@@ -59,18 +65,22 @@ Public Class GShopFile
             MsgBox("Error: Failed to open file for writing: " & filename & vbCrLf & ex.Message)
             Exit Sub
         End Try
-        bw.Write(Me.header)
-        bw.Write(Me.GShopItems.Count)
-        For iItem As Integer = 0 To GShopItems.Count - 1
-            GShopItems(iItem).Save(bw)
-        Next
-        ' Categories follow all items, the same order the reading constructor uses.
-        bw.Write(Me.GShopCategories.Count)
-        For iItem As Integer = 0 To GShopCategories.Count - 1
-            GShopCategories(iItem).Save(bw)
-        Next
-        bw.Close()
-        fh.Close()
+        Try
+            bw.Write(Me.header)
+            bw.Write(Me.GShopItems.Count)
+            For iItem As Integer = 0 To GShopItems.Count - 1
+                GShopItems(iItem).Save(bw)
+            Next
+            ' Categories follow all items, the same order the reading constructor uses.
+            bw.Write(Me.GShopCategories.Count)
+            For iItem As Integer = 0 To GShopCategories.Count - 1
+                GShopCategories(iItem).Save(bw)
+            Next
+        Finally
+            ' A write that throws still releases the file.
+            bw.Close()
+            fh.Close()
+        End Try
     End Sub
 
 End Class

@@ -2,9 +2,9 @@ Public Class MoneyControl
 
     Public Property Coin() As Integer
         Get
-            ' One gold is 10000 copper and one silver 100. The sum is converted back to Integer on
-            ' return.
-            Return CDbl(txtG.Text) * 10000 + CDbl(txtS.Text) * 100 + CDbl(txtC.Text)
+            ' One gold is 10000 copper and one silver 100; an empty box counts 0. The sum is
+            ' converted back to Integer on return.
+            Return Val(txtG.Text) * 10000 + Val(txtS.Text) * 100 + Val(txtC.Text)
         End Get
         Set(ByVal value As Integer)
             ' Example: 1234567 splits into 123 gold, 45 silver and 67 copper. Gold is set first so
@@ -27,18 +27,18 @@ Public Class MoneyControl
     Private Sub txtG_TextChanged(sender As Object, e As EventArgs) Handles txtG.TextChanged
         ' 200000 gold is 2,000,000,000 copper, which is inside the Integer range. Silver and
         ' copper are only rechecked when their own box changes.
-        If Int(txtG.Text) > 200000 Then txtG.Text = 200000
-        If Int(txtG.Text) < 0 Then txtG.Text = 0
+        If Val(txtG.Text) > 200000 Then txtG.Text = 200000
+        If Val(txtG.Text) < 0 Then txtG.Text = 0
     End Sub
 
     Private Sub txtS_TextChanged(sender As Object, e As EventArgs) Handles txtS.TextChanged
-        If Int(txtG.Text) = 200000 And Int(txtS.Text) > 0 Then txtS.Text = 0
-        If Int(txtS.Text) > 99 Then txtS.Text = 99
-        If Int(txtS.Text) < 0 Then txtS.Text = 0
+        If Val(txtG.Text) = 200000 And Val(txtS.Text) > 0 Then txtS.Text = 0
+        If Val(txtS.Text) > 99 Then txtS.Text = 99
+        If Val(txtS.Text) < 0 Then txtS.Text = 0
     End Sub
 
     Private Sub txtC_TextChanged(sender As Object, e As EventArgs) Handles txtC.TextChanged
-        If Int(txtG.Text) = 200000 And Int(txtC.Text) > 0 Or Int(txtC.Text) < 0 Then txtC.Text = 0
-        If Int(txtC.Text) > 99 Then txtC.Text = 99
+        If Val(txtG.Text) = 200000 And Val(txtC.Text) > 0 Or Val(txtC.Text) < 0 Then txtC.Text = 0
+        If Val(txtC.Text) > 99 Then txtC.Text = 99
     End Sub
 End Class

@@ -23,68 +23,74 @@ Public Class NPCGenFile
             Exit Sub
         End Try
 
-        ' The header is five Int32 values (20 bytes): the version, then the four section counts.
-        Version = br.ReadInt32
-        Dim MaxCreatures As Integer = br.ReadInt32
-        Dim MaxResources As Integer = br.ReadInt32
-        Dim MaxDynamics As Integer = br.ReadInt32
-        Dim MaxTriggers As Integer = br.ReadInt32
+        Try
+            ' The header is five Int32 values (20 bytes): the version, then the four section counts.
+            Version = br.ReadInt32
+            Dim MaxCreatures As Integer = br.ReadInt32
+            Dim MaxResources As Integer = br.ReadInt32
+            Dim MaxDynamics As Integer = br.ReadInt32
+            Dim MaxTriggers As Integer = br.ReadInt32
 
 
-        ' Any nonzero count passes this test. A negative count makes the loop run zero times.
-        If MaxCreatures Then
-            For I As Integer = 1 To MaxCreatures
+            ' Any nonzero count passes this test. A negative count makes the loop run zero times.
+            If MaxCreatures Then
+                For I As Integer = 1 To MaxCreatures
 
-                Try
-                    Creatures.Add(New NPCGen.Creature(br))
-                Catch ex As Exception
-                    MsgBox("Failed on Creature #" & I)
-                    ' A failed entry ends only its own section. The next section reads on from
-                    ' wherever the stream stopped.
-                    Exit For
-                End Try
+                    Try
+                        Creatures.Add(New NPCGen.Creature(br))
+                    Catch ex As Exception
+                        MsgBox("Failed on Creature #" & I)
+                        ' A failed entry ends only its own section. The next section reads on from
+                        ' wherever the stream stopped.
+                        Exit For
+                    End Try
 
-            Next
-        End If
+                Next
+            End If
 
-        If MaxResources Then
-            For I As Integer = 1 To MaxResources
+            If MaxResources Then
+                For I As Integer = 1 To MaxResources
 
-                Try
-                    Resources.Add(New NPCGen.Resource(br))
-                Catch ex As Exception
-                    MsgBox("Failed on Resource #" & I)
-                    Exit For
-                End Try
+                    Try
+                        Resources.Add(New NPCGen.Resource(br))
+                    Catch ex As Exception
+                        MsgBox("Failed on Resource #" & I)
+                        Exit For
+                    End Try
 
-            Next
-        End If
+                Next
+            End If
 
-        If MaxDynamics Then
-            For I As Integer = 1 To MaxDynamics
+            If MaxDynamics Then
+                For I As Integer = 1 To MaxDynamics
 
-                Try
-                    Dynamics.Add(New NPCGen.Dynamic(br))
-                Catch ex As Exception
-                    MsgBox("Failed on Dynamic #" & I)
-                    Exit For
-                End Try
+                    Try
+                        Dynamics.Add(New NPCGen.Dynamic(br))
+                    Catch ex As Exception
+                        MsgBox("Failed on Dynamic #" & I)
+                        Exit For
+                    End Try
 
-            Next
-        End If
+                Next
+            End If
 
-        If MaxTriggers Then
-            For I As Integer = 1 To MaxTriggers
+            If MaxTriggers Then
+                For I As Integer = 1 To MaxTriggers
 
-                Try
-                    Triggers.Add(New NPCGen.Trigger(br))
-                Catch ex As Exception
-                    MsgBox("Failed on Trigger #" & I)
-                    Exit For
-                End Try
+                    Try
+                        Triggers.Add(New NPCGen.Trigger(br))
+                    Catch ex As Exception
+                        MsgBox("Failed on Trigger #" & I)
+                        Exit For
+                    End Try
 
-            Next
-        End If
+                Next
+            End If
+        Catch
+            ' A file cut short is released before the error goes on.
+            br.Close()
+            Throw
+        End Try
 
         br.Close()
         fh.Close()

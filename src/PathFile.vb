@@ -21,14 +21,20 @@ Public Class PathFile
             MsgBox("Error: Failed to open file: " & filename & vbCr & ex.Message)
             Exit Sub
         End Try
-        ' Skips the signature, which Save writes as DIMP.
-        br.ReadBytes(4)
-        Dim count = br.ReadInt32
-        For i = 1 To count
-            Dim p As Path.Path
-            p = New Path.Path(br)
-            Paths.Add(p)
-        Next
+        Try
+            ' Skips the signature, which Save writes as DIMP.
+            br.ReadBytes(4)
+            Dim count = br.ReadInt32
+            For i = 1 To count
+                Dim p As Path.Path
+                p = New Path.Path(br)
+                Paths.Add(p)
+            Next
+        Catch
+            ' A file cut short is released before the error goes on.
+            br.Close()
+            Throw
+        End Try
         br.Close()
         fh.Close()
 

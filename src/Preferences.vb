@@ -27,19 +27,25 @@ Public Class Preferences
             Exit Sub
         End Try
         br = New BinaryReader(fh)
-        Version = br.ReadByte
+        Try
+            Version = br.ReadByte
 
-        UpgradeCfg = False
-        If Version < 1 Then UpgradeCfg = True
+            UpgradeCfg = False
+            If Version < 1 Then UpgradeCfg = True
 
-        ' This must be read before the filename. The filename setter turns global elements off
-        ' when the file no longer exists, and setting this flag afterwards would undo that.
-        EnableGlobalElements = br.ReadBoolean
-        GlobalElementsFilename = br.ReadString
-        CheckUpdates = br.ReadBoolean
-        If Version >= 1 Then
-            CheckUpdatesUseProxy = br.ReadBoolean
-        End If
+            ' This must be read before the filename. The filename setter turns global elements off
+            ' when the file no longer exists, and setting this flag afterwards would undo that.
+            EnableGlobalElements = br.ReadBoolean
+            GlobalElementsFilename = br.ReadString
+            CheckUpdates = br.ReadBoolean
+            If Version >= 1 Then
+                CheckUpdatesUseProxy = br.ReadBoolean
+            End If
+        Catch
+            ' A file cut short is released before the error goes on.
+            br.Close()
+            Throw
+        End Try
         br.Close()
         fh.Close()
         br = Nothing

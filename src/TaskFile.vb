@@ -19,31 +19,37 @@ Public Class TaskFile
             Exit Sub
         End Try
 
-        ' version
-        version = br.ReadByte
-        ' flags
-        flags = br.ReadBytes(3)
-        'count
-        Dim count As Integer = br.ReadInt32
+        Try
+            ' version
+            version = br.ReadByte
+            ' flags
+            flags = br.ReadBytes(3)
+            'count
+            Dim count As Integer = br.ReadInt32
 
-        ' All offsets are read first, because seeking to a task moves the stream off the offset
-        ' table.
-        Dim pos As New List(Of Integer)
+            ' All offsets are read first, because seeking to a task moves the stream off the offset
+            ' table.
+            Dim pos As New List(Of Integer)
 
-        For i = 1 To count
-            pos.Add(br.ReadInt32)
-        Next
-        For Each p In pos
-            ' Offsets are absolute file positions, so tasks may be stored in any order.
-            br.BaseStream.Position = p
-            Try
-                Dim tsk As New Task.Task(br, version)
-                Tasks.Add(tsk)
-            Catch
-                ' A task that fails is skipped, and loading continues at the next offset.
-                MsgBox("Caught exception while loading task.data !")
-            End Try
-        Next
+            For i = 1 To count
+                pos.Add(br.ReadInt32)
+            Next
+            For Each p In pos
+                ' Offsets are absolute file positions, so tasks may be stored in any order.
+                br.BaseStream.Position = p
+                Try
+                    Dim tsk As New Task.Task(br, version)
+                    Tasks.Add(tsk)
+                Catch
+                    ' A task that fails is skipped, and loading continues at the next offset.
+                    MsgBox("Caught exception while loading task.data !")
+                End Try
+            Next
+        Catch
+            ' A file cut short is released before the error goes on.
+            br.Close()
+            Throw
+        End Try
 
         br.Close()
         fh.Close()

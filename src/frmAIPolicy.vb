@@ -357,9 +357,10 @@ Public Class frmAIPolicy
                 Case MsgBoxResult.Cancel
                     e.Cancel = True
                 Case MsgBoxResult.Yes
-                    ' If the form is read-only, Save only shows a message and the form still
-                    ' closes without writing.
+                    ' If the form is read-only, Save only shows a message and the form stays open
+                    ' with its changes.
                     Save()
+                    e.Cancel = UnsavedChanges
                 Case Else
                     UnsavedChanges = False
             End Select

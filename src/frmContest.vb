@@ -353,7 +353,9 @@ Public Class frmContest
             If res = MsgBoxResult.Cancel Then
                 e.Cancel = True
             ElseIf res = MsgBoxResult.Yes Then
+                ' A save that wrote nothing (read-only) keeps the form open.
                 Save()
+                e.Cancel = UnsavedChanges
             Else
                 UnsavedChanges = False
             End If

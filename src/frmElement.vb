@@ -58,8 +58,7 @@ Public Class frmElement
     End Sub
 
     Public Sub Save(ByVal filename As String)
-        ' The unsaved flag is left as it was, so a Yes on closing still lets the form close
-        ' without writing.
+        ' The unsaved flag is left as it was, so a Yes on closing keeps the form open.
         If _ReadOnly Then
             MsgBox("This file was opened as read-only. Unable to save.")
             Return
@@ -215,7 +214,9 @@ Public Class frmElement
                 Case MsgBoxResult.Cancel
                     e.Cancel = True
                 Case MsgBoxResult.Yes
+                    ' A save that wrote nothing (read-only) keeps the form open.
                     Save()
+                    e.Cancel = UnsavedChanges
                 Case Else
                     ' Choosing No drops the changes, so the flag is cleared and the form closes.
                     UnsavedChanges = False

@@ -461,6 +461,14 @@ Partial Public Class frmGShop
                     ' It matches because categories are never moved or deleted here.
                     DirectCast(Me.Tag, GShopFile).GShopCategories(Me.lstItems.SelectedNode.Parent.Index).SubCategories.Remove( _
                         CStr(Me.lstItems.SelectedNode.Tag))
+                    ' The items of the later subcategories move up one place with their nodes.
+                    Dim laterNode As TreeNode = Me.lstItems.SelectedNode.NextNode
+                    Do While laterNode IsNot Nothing
+                        For Each itemNode As TreeNode In laterNode.Nodes
+                            DirectCast(itemNode.Tag, JadeEdit.GShop.GShopItem).SubCategory -= 1
+                        Next
+                        laterNode = laterNode.NextNode
+                    Loop
                     Me.lstItems.SelectedNode.Remove()
                     Me.lstItems.Select()
                     Me.UnsavedChanges = True

@@ -447,8 +447,8 @@ Partial Public Class frmNPCGen
             Dim tTriggerNode As TreeNode = New TreeNode()
             Dim tTrigger As Trigger = CType(Me.lstTriggers.SelectedNode.Tag, Trigger).Clone()
             CType(Tag, NPCGenFile).Triggers.Add(tTrigger)
-            ' The cloned node shows only the ID, not the "[ID] Name" form built in Populate.
-            tTriggerNode.Text = CStr(tTrigger.ID)
+            ' The cloned node shows the "[ID] Name" form built in Populate.
+            tTriggerNode.Text = "[" & tTrigger.ID & "] " & tTrigger.Name
             tTriggerNode.Tag = tTrigger
             Me.lstTriggers.Nodes.Add(tTriggerNode)
             Me.lstTriggers.SelectedNode = tTriggerNode

@@ -43,14 +43,15 @@ Partial Public Class frmNPCGen
                 creature.Unknown10 = Creature_Unknown9.Text
 
                 'Creatureds
-                Dim creatureSpawn As NPCGen.Creatured = creature.Creatures(lstCreatured.SelectedIndex)
-                ' The lookup above uses lstCreatured.SelectedIndex as a position in
+                ' The lookup below uses lstCreatured.SelectedIndex as a position in
                 ' creature.Creatures. It depends on the list showing those entries in the same
-                ' order and on one entry being selected, because SelectedIndex is -1 when nothing
-                ' is selected.
-                creatureSpawn.ID = Creatured_ID.Text
-                creatureSpawn.Respawn = Creatured_Respawn.Text
-                creatureSpawn.Amount = Creatured_Amount.Text
+                ' order; with no entry selected (SelectedIndex -1) only the creature is written.
+                If lstCreatured.SelectedIndex >= 0 Then
+                    Dim creatureSpawn As NPCGen.Creatured = creature.Creatures(lstCreatured.SelectedIndex)
+                    creatureSpawn.ID = Creatured_ID.Text
+                    creatureSpawn.Respawn = Creatured_Respawn.Text
+                    creatureSpawn.Amount = Creatured_Amount.Text
+                End If
 
                 'Track changes
                 UnsavedChanges = True
@@ -85,12 +86,14 @@ Partial Public Class frmNPCGen
                 resource.Unknown13 = Resource_Unknown13.Text
 
                 'Resourceds
-                Dim resourceSpawn As NPCGen.Resourced = resource.Resources(lstResourced.SelectedIndex)
                 ' As with creatures, the index comes from lstResourced.SelectedIndex and must line
-                ' up with resource.Resources.
-                resourceSpawn.ID = Resourced_ID.Text
-                resourceSpawn.Respawn = Resourced_Respawn.Text
-                resourceSpawn.Amount = Resourced_Amount.Text
+                ' up with resource.Resources; with no entry selected only the resource is written.
+                If lstResourced.SelectedIndex >= 0 Then
+                    Dim resourceSpawn As NPCGen.Resourced = resource.Resources(lstResourced.SelectedIndex)
+                    resourceSpawn.ID = Resourced_ID.Text
+                    resourceSpawn.Respawn = Resourced_Respawn.Text
+                    resourceSpawn.Amount = Resourced_Amount.Text
+                End If
 
                 'Track changes
                 UnsavedChanges = True
@@ -193,8 +196,9 @@ Partial Public Class frmNPCGen
                 ' asks again.
                 e.Cancel = True
             ElseIf response = MsgBoxResult.Yes Then
-                ' e.Cancel is left False here, so the form closes once Save returns.
+                ' The form closes once Save returns, unless it wrote nothing (read-only).
                 Save()
+                e.Cancel = UnsavedChanges
             Else
                 ' Clearing the flag means nothing else that checks UnsavedChanges treats the
                 ' discarded edits as pending.

@@ -209,5 +209,6 @@ Public Class frmPath
         lstPaths.Items(lstPaths.Items.Count - 1).Selected = True
         lstPaths.Items(lstPaths.Items.Count - 1).EnsureVisible()
         lstPaths.Select()
+        UnsavedChanges = True
     End Sub
 End Class

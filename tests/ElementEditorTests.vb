@@ -100,7 +100,7 @@ Public Class ElementEditorTests
     End Sub
 
     <Fact>
-    Public Sub MoneyEditorJoinsGoldSilverAndCopper()
+    Public Sub MoneyEditorJoinsGoldSilverAndCopperAndTextIsCutToItsField()
         Dim data As Element.ElementFile = EmptyElementFile(_FileName)
         Add(Of Element.Monster)(data, 30, "Crab").Money = 10203
         Dim editor As frmElement = Open(data, ListType.Monster)
@@ -108,11 +108,16 @@ Public Class ElementEditorTests
         EditWithEditor(editor, "Money", Sub(c)
                                             Dim money As MoneyControl = c
                                             Assert.Equal({"1", "2", "3"}, {money.txtG.Text, money.txtS.Text, money.txtC.Text})
+                                            money.txtG.Text = ""
                                             money.txtS.Text = "150"
                                             money.txtC.Text = "7"
                                         End Sub)
+        ' A description longer than its 16 characters is cut there.
+        EditInGrid(editor, "Description1", "Shelled and slow to anger")
 
-        Assert.Equal(19907, DirectCast(SaveAndReopen(editor, ListType.Monster)(0), Element.Monster).Money)
+        Dim reopened As Element.Monster = SaveAndReopen(editor, ListType.Monster)(0)
+        Assert.Equal(9907, reopened.Money)
+        Assert.Equal("Shelled and slow", reopened.Description1)
     End Sub
 
     <Fact>

@@ -38,6 +38,10 @@ Public Class OpenSaveTests
 
         Assert.Equal({"This file was opened as read-only. Unable to save."}, AnswerDialogs(Sub() Raise(main, "menuSave_Click"), "OK"))
         Assert.Equal(before, File.ReadAllBytes(filename))
+        ' Yes on closing saves nothing and keeps the form open with its changes.
+        Assert.Equal({"You have unsaved changes to this file! Do you wish to save changes?", "This file was opened as read-only. Unable to save."},
+                     AnswerDialogs(Sub() Raise(main, "menuClose_Click"), "Yes", "OK"))
+        Assert.False(editor.IsDisposed)
         Assert.Equal({"You have unsaved changes to this file! Do you wish to save changes?"}, AnswerDialogs(Sub() Raise(main, "menuClose_Click"), "No"))
         Assert.True(editor.IsDisposed)
     End Sub
@@ -61,24 +65,36 @@ Public Class OpenSaveTests
 
     <Fact>
     Public Sub TasksShowTheirSubtasks()
-        ' A task read from zeros ends with its subtask count; that gives the record's length.
+        ' A task read from zeros ends with its subtask count; that gives the record's length. The
+        ' conversation and 24 bytes stand before that count, and before them the timed rewards
+        ' after their count and five factors.
         Dim zeros As New MemoryStream(New Byte(65535) {})
         Dim probe As New Task.Task(New BinaryReader(zeros, Text.Encoding.Unicode), 1)
         Dim length As Integer = zeros.Position
+        zeros.Position = 0
+        Dim conversation As New Task.Conversation(New BinaryReader(zeros, Text.Encoding.Unicode), 1)
+        Dim timed As Integer = length - 4 - zeros.Position - 24 - 20 - 4
+        zeros.Position = 0
+        Dim reward As New Task.Reward(New BinaryReader(zeros, Text.Encoding.Unicode), 1)
+        Dim rewardLength As Integer = zeros.Position
         Dim filename As String = IO.Path.Combine(ScratchFolder(), "tasks.data")
         Using bw As New BinaryWriter(File.Create(filename), Text.Encoding.Unicode)
             bw.Write(New Byte() {1, 0, 0, 0})
             WriteInts(bw, 1, 12)
-            For Each entry In {(1, "Voyage", 1), (2, "Set sail", 0)}
-                Dim record(length - 1) As Byte
+            ' The first task has two timed rewards, the first with title 10432.
+            For Each entry In {(1, "Voyage", 1, 2), (2, "Set sail", 0, 0)}
+                Dim record(length + entry.Item4 * rewardLength - 1) As Byte
                 BitConverter.GetBytes(entry.Item1).CopyTo(record, 0)
                 Text.Encoding.Unicode.GetBytes(entry.Item2).CopyTo(record, 4)
-                BitConverter.GetBytes(entry.Item3).CopyTo(record, length - 4)
+                BitConverter.GetBytes(entry.Item4).CopyTo(record, timed)
+                If entry.Item4 > 0 Then BitConverter.GetBytes(10432).CopyTo(record, timed + 24 + 44)
+                BitConverter.GetBytes(entry.Item3).CopyTo(record, record.Length - 4)
                 bw.Write(record)
             Next
         End Using
 
-        Dim editor As frmTask = MainWindow().OpenDocument(filename, 2, False)
+        Dim editor As frmTask = Nothing
+        Assert.Empty(AnswerDialogs(Sub() editor = MainWindow().OpenDocument(filename, 2, False)))
         Assert.StartsWith("[1] Voyage", editor.lstTasks.Nodes(0).Text)
         Assert.StartsWith("[2] Set sail", editor.lstTasks.Nodes(0).Nodes(0).Text)
         editor.lstTasks.SelectedNode = editor.lstTasks.Nodes(0).Nodes(0)
@@ -202,6 +218,7 @@ Public Class OpenSaveTests
         Dim spawn As New NPCGen.Creature With {.X = 1.5}
         spawn.Creatures.Add(New NPCGen.Creatured With {.ID = 1234})
         data.Creatures.Add(spawn)
+        data.Creatures.Add(New NPCGen.Creature)
         data.Write(filename)
 
         Dim main As frmMain = MainWindow()
@@ -210,10 +227,14 @@ Public Class OpenSaveTests
         editor.lstCreatures.SelectedNode = editor.lstCreatures.Nodes(0)
         editor.Creature_X.Text = "2.5"
         editor.btnApplyChanges.PerformClick()
+        ' A creature with no spawn entries applies its own fields.
+        editor.lstCreatures.SelectedNode = editor.lstCreatures.Nodes(1)
+        editor.Creature_X.Text = "4"
+        editor.btnApplyChanges.PerformClick()
         Raise(main, "menuSave_Click")
         editor.Close()
 
-        Assert.Equal(2.5F, New NPCGenFile(filename).Creatures(0).X)
+        Assert.Equal({2.5F, 4.0F}, New NPCGenFile(filename).Creatures.Select(Function(c) c.X))
     End Sub
 
     <Fact>
@@ -223,6 +244,7 @@ Public Class OpenSaveTests
         Dim resource As New NPCGen.Resource
         resource.Resources.Add(New NPCGen.Resourced With {.ID = 300, .Respawn = 10, .Amount = 2})
         data.Resources.Add(resource)
+        data.Resources.Add(New NPCGen.Resource)
         data.Write(filename)
 
         Dim main As frmMain = MainWindow()
@@ -232,10 +254,16 @@ Public Class OpenSaveTests
         Assert.Equal({"300", "10", "2"}, {editor.Resourced_ID.Text, editor.Resourced_Respawn.Text, editor.Resourced_Amount.Text})
         editor.Resourced_Amount.Text = "5"
         editor.btnApplyChanges.PerformClick()
+        ' A resource with no entries applies its own fields.
+        editor.lstResources.SelectedNode = editor.lstResources.Nodes(1)
+        editor.Resource_X.Text = "4"
+        editor.btnApplyChanges.PerformClick()
         Raise(main, "menuSave_Click")
         editor.Close()
 
-        Assert.Equal(5, New NPCGenFile(filename).Resources(0).Resources(0).Amount)
+        Dim saved As NPCGenFile = New NPCGenFile(filename)
+        Assert.Equal(5, saved.Resources(0).Resources(0).Amount)
+        Assert.Equal(4.0F, saved.Resources(1).X)
     End Sub
 
     <Fact>
@@ -251,7 +279,9 @@ Public Class OpenSaveTests
         editor.lstPaths.Items(0).Selected = True
         editor.txtPath.Text = "models\boat.ecm"
         Raise(main, "menuSave_Click")
-        editor.Close()
+        ' A row added and left empty is a change too.
+        editor.btnPathAdd.PerformClick()
+        Assert.Equal({"You have unsaved changes to this file! Do you wish to save changes?"}, AnswerDialogs(Sub() editor.Close(), "No"))
 
         Assert.Equal("models\boat.ecm", New PathFile(filename).Paths(0).Path)
     End Sub
@@ -276,12 +306,15 @@ Public Class OpenSaveTests
         Assert.Equal({"New Item", "Tonic"}, mana.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         editor.lstItems.SelectedNode = mana.Nodes(1)
         Assert.Equal({"Are you sure you want to delete the item?"}, AnswerDialogs(Sub() editor.btnDelete.PerformClick(), "Yes"))
+        ' The empty first subcategory goes; the item moves up with its own.
+        editor.lstItems.SelectedNode = editor.lstItems.Nodes(0).Nodes(0)
+        Assert.Equal({"Are you sure you want to delete the category?"}, AnswerDialogs(Sub() editor.btnDelete.PerformClick(), "Yes"))
         Raise(main, "menuSave_Click")
         editor.Close()
 
         Dim saved As GShop.GShopItem = Assert.Single(New GShopFile(filename).GShopItems)
         Assert.StartsWith("New Item", saved.Name)
-        Assert.Equal(1, saved.SubCategory)
+        Assert.Equal(0, saved.SubCategory)
     End Sub
 
     ''' <summary>

@@ -428,11 +428,11 @@ Public Class Reward 'Tested (work fine for version 122)
         ClanContrib = br.ReadInt32 'ClanContrib
         _UnknownInt.Add(br.ReadInt32)
         Title = br.ReadInt32 'Title
-        If Title = 10432 Or Title = 10264 Or Title = 10425 Or Title = 10294 Then MsgBox(CStr(Title))
+        If Title = 10432 Or Title = 10264 Or Title = 10425 Or Title = 10294 Then Debug.Print(CStr(Title))
         AdjustPKValue = br.ReadInt32 'Adjust PKValue
         ' ReadBoolean consumes exactly one byte, and any nonzero byte gives True.
         ClearPKValue = br.ReadBoolean 'Clear PKValue
-        _UnknownByte.Add(br.ReadBoolean)
+        _UnknownByte.Add(br.ReadByte)
 
         ModoHonor = br.ReadInt32 'ModoHonor
         JadeonHonor = br.ReadInt32 'JadeonHonor

@@ -1307,15 +1307,13 @@ Public Class Task
         ' The timed-reward section starts with a count, followed by five 4-byte factors (20
         ' bytes).
         Dim amountOfTimed = br.ReadInt32
-        Dim timedFactors(5) As Integer
         For index = 0 To 4
-            timedFactors(index) = br.ReadInt32
+            RewardTimeFactors.Add(br.ReadSingle)
         Next
 
-        Dim timedRewards As New List(Of Reward)
-        If amountOfTimed > 0 Then
-            timedRewards.Add(New Reward(br, ver))
-        End If
+        For index = 1 To amountOfTimed
+            RewardTimed.Add(New Reward(br, ver))
+        Next
 
         ' Another 24 bytes are dropped, not kept in UnknownByte, before the conversation block.
         br.ReadBytes(24)
