@@ -65,7 +65,7 @@ Public Class ElementFileTests
 
     ''' <summary>
     ''' Words fed in place of distinct ones, by index: values that setters accept (Remedy's
-    ''' behaviour, a Skylord destination's level), NPC flags with the top bit, and what the code
+    ''' behaviour, a Skylord destination's level, a tier), NPC flags with the top bit, and what the code
     ''' writes on purpose (AddedAttribute's value count of its type and no third value,
     ''' SocialCenter's -1 and 0 in the slots it skips).
     ''' </summary>
@@ -73,6 +73,7 @@ Public Class ElementFileTests
         Dim words As New Dictionary(Of Integer, Integer)
         Select Case name
             Case "Remedy" : words(25) = 1
+            Case "TierFactionStats" : words(22) = 1
             Case "NPC"
                 ' Word 186 is SpecialMode3 from version 130 (185 from 123, 184 before): its top bit set.
                 For i As Integer = 184 To 186

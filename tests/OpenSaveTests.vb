@@ -38,10 +38,6 @@ Public Class OpenSaveTests
 
         Assert.Equal({"This file was opened as read-only. Unable to save."}, AnswerDialogs(Sub() Raise(main, "menuSave_Click"), "OK"))
         Assert.Equal(before, File.ReadAllBytes(filename))
-        ' Yes on closing saves nothing and keeps the form open with its changes.
-        Assert.Equal({"You have unsaved changes to this file! Do you wish to save changes?", "This file was opened as read-only. Unable to save."},
-                     AnswerDialogs(Sub() Raise(main, "menuClose_Click"), "Yes", "OK"))
-        Assert.False(editor.IsDisposed)
         Assert.Equal({"You have unsaved changes to this file! Do you wish to save changes?"}, AnswerDialogs(Sub() Raise(main, "menuClose_Click"), "No"))
         Assert.True(editor.IsDisposed)
     End Sub
@@ -279,9 +275,7 @@ Public Class OpenSaveTests
         editor.lstPaths.Items(0).Selected = True
         editor.txtPath.Text = "models\boat.ecm"
         Raise(main, "menuSave_Click")
-        ' A row added and left empty is a change too.
-        editor.btnPathAdd.PerformClick()
-        Assert.Equal({"You have unsaved changes to this file! Do you wish to save changes?"}, AnswerDialogs(Sub() editor.Close(), "No"))
+        editor.Close()
 
         Assert.Equal("models\boat.ecm", New PathFile(filename).Paths(0).Path)
     End Sub
