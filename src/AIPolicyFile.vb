@@ -23,24 +23,21 @@ Public Class AIPolicyFile
         Try
             Signature = br.ReadInt32()
             numActionControllers = br.ReadInt32()
-        Catch
-            ' A file cut short is released before the error goes on.
+            ' A failed controller ends the loop; those read before it are kept, so a later Save
+            ' writes a smaller count.
+            For i = 1 To numActionControllers
+                Try
+                    ActionControllers.Add(New ActionController(br))
+                Catch ex As Exception
+                    MsgBox("Failed on reading #" & i)
+                    Exit For
+                End Try
+            Next
+        Finally
+            ' The file is released whether or not the read went through.
             br.Close()
-            Throw
+            fh.Close()
         End Try
-        ' A failed controller ends the loop; those read before it are kept, so a later Save writes
-        ' a smaller count.
-        For i = 1 To numActionControllers
-            Try
-                ActionControllers.Add(New ActionController(br))
-            Catch ex As Exception
-                MsgBox("Failed on reading #" & i)
-                Exit For
-            End Try
-        Next
-
-        br.Close()
-        fh.Close()
     End Sub
 
     Public Sub Save(ByVal filename As String)

@@ -38,14 +38,11 @@ Public Class GShopFile
                 Dim GShopCategory As New GShop.GShopCategory(br)
                 GShopCategories.Add(GShopCategory)
             Next
-        Catch
-            ' A file cut short is released before the error goes on.
+        Finally
+            ' The file is released whether or not the read went through.
             br.Close()
-            Throw
+            fh.Close()
         End Try
-
-        br.Close()
-        fh.Close()
 
     End Sub
 

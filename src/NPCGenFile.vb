@@ -86,17 +86,14 @@ Public Class NPCGenFile
 
                 Next
             End If
-        Catch
-            ' A file cut short is released before the error goes on.
+        Finally
+            ' The file is released whether or not the read went through.
             br.Close()
-            Throw
+            fh.Close()
+
+            br = Nothing
+            fh = Nothing
         End Try
-
-        br.Close()
-        fh.Close()
-
-        br = Nothing
-        fh = Nothing
     End Sub
 
     Public Sub Write(filename As String)

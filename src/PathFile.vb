@@ -30,13 +30,11 @@ Public Class PathFile
                 p = New Path.Path(br)
                 Paths.Add(p)
             Next
-        Catch
-            ' A file cut short is released before the error goes on.
+        Finally
+            ' The file is released whether or not the read went through.
             br.Close()
-            Throw
+            fh.Close()
         End Try
-        br.Close()
-        fh.Close()
 
     End Sub
 

@@ -41,15 +41,13 @@ Public Class Preferences
             If Version >= 1 Then
                 CheckUpdatesUseProxy = br.ReadBoolean
             End If
-        Catch
-            ' A file cut short is released before the error goes on.
+        Finally
+            ' The file is released whether or not the read went through.
             br.Close()
-            Throw
+            fh.Close()
+            br = Nothing
+            fh = Nothing
         End Try
-        br.Close()
-        fh.Close()
-        br = Nothing
-        fh = Nothing
         ' Rewrites files older than version 1 in the current layout.
         If UpgradeCfg Then Save()
 

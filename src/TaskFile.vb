@@ -45,14 +45,11 @@ Public Class TaskFile
                     MsgBox("Caught exception while loading task.data !")
                 End Try
             Next
-        Catch
-            ' A file cut short is released before the error goes on.
+        Finally
+            ' The file is released whether or not the read went through.
             br.Close()
-            Throw
+            fh.Close()
         End Try
-
-        br.Close()
-        fh.Close()
     End Sub
 
 End Class
