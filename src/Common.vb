@@ -11,28 +11,26 @@ Public Module Common
     ''' Both conversions use code page 936; unmappable characters or bytes become the encoding's
     ''' replacement character instead of raising an error.
     ''' </summary>
-    Function ConvertFromBig5(ByVal bytes() As Byte) As String
+    Function ConvertFromGB2312(ByVal bytes() As Byte) As String
         ' In the following, you should set "936" to your code page
-        Dim ecBig5 As Encoding = Encoding.GetEncoding(936)
+        Dim ecGB2312 As Encoding = Encoding.GetEncoding(936)
 
         ' Convert the byte data into Unicode bytes.
-        Dim utfunicode As Byte() = Encoding.Convert(ecBig5, Encoding.Unicode, bytes)
+        Dim utfunicode As Byte() = Encoding.Convert(ecGB2312, Encoding.Unicode, bytes)
 
         ' Convert the new byte[] into a string.
         Return Encoding.Unicode.GetString(utfunicode)
     End Function
 
-    Function ConvertToBig5(ByVal str As String) As Byte()
+    Function ConvertToGB2312(ByVal str As String) As Byte()
         ' In the following, you should set "936" to your code page
-        Dim ecBig5 As Encoding = Encoding.GetEncoding(936)
+        Dim ecGB2312 As Encoding = Encoding.GetEncoding(936)
 
         ' Convert the string into a byte[]
         Dim unicodebytes As Byte() = Encoding.Unicode.GetBytes(str)
 
         ' Perform the conversion from one encoding to the other
-        Dim Bigbytes As Byte() = Encoding.Convert(Encoding.Unicode, ecBig5, unicodebytes)
-
-        Return Bigbytes
+        Return Encoding.Convert(Encoding.Unicode, ecGB2312, unicodebytes)
     End Function
 
     Sub WriteString(ByRef bw As IO.BinaryWriter, ByVal length As Integer, ByVal value As String)
@@ -50,8 +48,6 @@ Public Module Common
     ''' without a NUL pass unchanged.
     ''' </summary>
     Function FixString(ByVal str As String) As String
-        Dim length As Integer = str.Length
-
         If str.Contains(vbNullChar) Then
             Return str.Substring(0, str.IndexOf(vbNullChar, StringComparison.Ordinal))
         End If

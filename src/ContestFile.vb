@@ -24,8 +24,7 @@ Public Class ContestFile
         Dim qcount As Integer = br.ReadInt32()
 
         For i = 1 To qcount
-            Dim q As New Contest.Question(br)
-            Questions.Add(q)
+            Questions.Add(New Contest.Question(br))
         Next
 
         br.Close()

@@ -30,13 +30,11 @@ Public Class GShopFile
             header = br.ReadBytes(4)
             Dim iNumGShopItems As Integer = br.ReadInt32
             For iIndex As Integer = 1 To iNumGShopItems
-                Dim GShopItem As New GShop.GShopItem(br)
-                GShopItems.Add(GShopItem)
+                GShopItems.Add(New GShop.GShopItem(br))
             Next
             Dim iNumCategories As Integer = br.ReadInt32
             For iIndex As Integer = 1 To iNumCategories
-                Dim GShopCategory As New GShop.GShopCategory(br)
-                GShopCategories.Add(GShopCategory)
+                GShopCategories.Add(New GShop.GShopCategory(br))
             Next
         Finally
             ' The file is released whether or not the read went through.

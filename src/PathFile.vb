@@ -4,7 +4,6 @@ Imports System.IO
 ''' </summary>
 Public Class PathFile
     Dim fh As FileStream
-    Dim br As BinaryReader
     Dim bw As BinaryWriter
     Public Paths As New List(Of Path.Path)
 
@@ -26,9 +25,7 @@ Public Class PathFile
             br.ReadBytes(4)
             Dim count = br.ReadInt32
             For i = 1 To count
-                Dim p As Path.Path
-                p = New Path.Path(br)
-                Paths.Add(p)
+                Paths.Add(New Path.Path(br))
             Next
         Finally
             ' The file is released whether or not the read went through.

@@ -2,7 +2,6 @@ Imports System.IO
 Public Class TaskFile
     Dim fh As FileStream
     Dim br As BinaryReader
-    Dim bw As BinaryWriter
 
     Public version As Integer
     Public flags() As Byte
@@ -38,8 +37,7 @@ Public Class TaskFile
                 ' Offsets are absolute file positions, so tasks may be stored in any order.
                 br.BaseStream.Position = p
                 Try
-                    Dim tsk As New Task.Task(br, version)
-                    Tasks.Add(tsk)
+                    Tasks.Add(New Task.Task(br, version))
                 Catch
                     ' A task that fails is skipped, and loading continues at the next offset.
                     MsgBox("Caught exception while loading task.data !")

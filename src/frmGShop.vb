@@ -100,8 +100,7 @@ Partial Public Class frmGShop
             order += 1
             newCat.Name = DirectCast(lstCat.Tag, JadeEdit.GShop.GShopCategory).Name
             For Each subcat As TreeNode In lstCat.Nodes
-                Dim subcatname As String = CStr(subcat.Tag)
-                newCat.SubCategories.Add(subcatname)
+                newCat.SubCategories.Add(CStr(subcat.Tag))
                 For Each item As TreeNode In subcat.Nodes
                     ' Category and SubCategory are written as stored, not taken from the node
                     ' position, so the handlers that move nodes must keep them equal to it.

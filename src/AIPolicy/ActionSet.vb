@@ -13,10 +13,10 @@ Public Class ActionSet
         ID = br.ReadInt32()
         Flags = br.ReadBytes(3)
 
-        ' Name is a fixed 128-byte Big5 field; Save writes these original bytes, so Name itself is
+        ' Name is a fixed 128-byte GB2312 field; Save writes these original bytes, so Name itself is
         ' never written.
         _NameBytes = br.ReadBytes(128)
-        Name = ConvertFromBig5(_NameBytes)
+        Name = ConvertFromGB2312(_NameBytes)
 
         Conditions = New Condition(br)
 

@@ -58,8 +58,7 @@ Public Class Procedure
                 Dim length As Integer = br.ReadInt32()
                 ' The prefix counts bytes; halving gives UTF-16 characters, e.g. 10 bytes become 5
                 ' characters.
-                Dim t As String = New String(br.ReadChars(length / 2))
-                Parameters.Add(t)
+                Parameters.Add(New String(br.ReadChars(length / 2)))
             Case ProcedureType.Reset_Agro
 
             Case ProcedureType.Execute_ActionSet
@@ -95,8 +94,7 @@ Public Class Procedure
 
                 ' Fixed 16-character field kept with its trailing NULs; Save pads it back to 16,
                 ' so it must not exceed 16 characters or the record grows.
-                Dim s As String = New String(br.ReadChars(16)) 'p4
-                Parameters.Add(s)
+                Parameters.Add(New String(br.ReadChars(16))) 'p4
 
                 Parameters.Add(br.ReadInt32())
                 Parameters.Add(br.ReadInt32())  'p6

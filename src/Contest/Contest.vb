@@ -16,8 +16,7 @@ Public Class Question
         Dim size As Integer = br.ReadInt32()
 
         For i = 1 To size
-            Dim t As New Answer(br)
-            Answers.Add(t)
+            Answers.Add(New Answer(br))
         Next
     End Sub
 

@@ -17,8 +17,7 @@ Public Class GShopCategory
         Name = New String(br.ReadChars(64))
         Dim iCats As Integer = br.ReadInt32
         For iIndex As Integer = 1 To iCats
-            Dim sName As String = New String(br.ReadChars(64))
-            SubCategories.Add(sName)
+            SubCategories.Add(New String(br.ReadChars(64)))
         Next
     End Sub
 

@@ -23,8 +23,8 @@ Public Class GShopItem
     Sub New(ByRef br As BinaryReader)
         ItemID = br.ReadInt32
         ItemQty = br.ReadInt32
-        ' The icon path is 128 raw Big5 bytes, not Unicode, so it is read as bytes and converted.
-        IconPath = Common.ConvertFromBig5(br.ReadBytes(128))
+        ' The icon path is 128 raw GB2312 bytes, not Unicode, so it is read as bytes and converted.
+        IconPath = Common.ConvertFromGB2312(br.ReadBytes(128))
         Item1Price = br.ReadInt32
         Item1TimeLimit = br.ReadInt32
         Item2Price = br.ReadInt32
@@ -153,11 +153,11 @@ Public Class GShopItem
         ' Field order must match the reading constructor exactly.
         bw.Write(Me.ItemID)
         bw.Write(Me.ItemQty)
-        Dim big5() As Byte = Common.ConvertToBig5(Me.IconPath)
+        Dim gb2312() As Byte = Common.ConvertToGB2312(Me.IconPath)
         ' Pads with zero bytes or truncates so exactly 128 bytes are written, keeping later fields
         ' at their offsets.
-        ReDim Preserve big5(127)
-        bw.Write(big5)
+        ReDim Preserve gb2312(127)
+        bw.Write(gb2312)
         bw.Write(Me.Item1Price)
         bw.Write(Me.Item1TimeLimit)
         bw.Write(Me.Item2Price)

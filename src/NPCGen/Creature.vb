@@ -59,8 +59,7 @@ Public Class Creature
         out.AddedIDCount = AddedIDCount
 
         For Each item In Creatures
-            Dim c As Creatured = item.Clone
-            out.Creatures.Add(c)
+            out.Creatures.Add(item.Clone)
         Next
         For Each item In AddedIDs
             out.AddedIDs.Add(item)

@@ -54,8 +54,7 @@ Namespace NPCGen
             Dst.AddedIDCount = AddedIDCount
 
             For Each Res In Resources
-                Dim TmpRes As Resourced = Res.Clone()
-                Dst.Resources.Add(TmpRes)
+                Dst.Resources.Add(Res.Clone())
             Next
 
             For Each ID In AddedIDs
@@ -238,7 +237,7 @@ Namespace NPCGen
     '================================================================
     Public Class Trigger
         ''' <summary>
-        ''' Timed event record, 200 bytes in all. The name is a fixed 128-byte Big5 field. Start and
+        ''' Timed event record, 200 bytes in all. The name is a fixed 128-byte GB2312 field. Start and
         ''' end times are six Int32 each, followed by Duration.
         ''' </summary>
         Public ID, Unknown2 As Integer
@@ -292,7 +291,7 @@ Namespace NPCGen
             Unknown2 = br.ReadInt32
             ' Always consumes exactly 128 bytes whatever the name's length, so later fields stay
             ' aligned.
-            Name = ConvertFromBig5(br.ReadBytes(128))
+            Name = ConvertFromGB2312(br.ReadBytes(128))
             Unknown3 = br.ReadByte
             Unknown4 = br.ReadInt32
             Unknown5 = br.ReadInt32
@@ -316,9 +315,9 @@ Namespace NPCGen
         Public Sub Write(ByRef bw As BinaryWriter)
             bw.Write(ID)
             bw.Write(Unknown2)
-            Dim ByteName() As Byte = ConvertToBig5(Name)
+            Dim ByteName() As Byte = ConvertToGB2312(Name)
             ' Pads the encoded name with zero bytes up to 128, or cuts it to 128. A cut can split
-            ' a two-byte Big5 character.
+            ' a two-byte GB2312 character.
             ReDim Preserve ByteName(127)
             bw.Write(ByteName)
             bw.Write(Unknown3)

@@ -1,7 +1,7 @@
 Imports System.IO
 Namespace Path
 ''' <summary>
-''' Record: Int32 ID, Int32 byte length, then that many Big5 bytes with no terminator.
+''' Record: Int32 ID, Int32 byte length, then that many GB2312 bytes with no terminator.
 ''' </summary>
 Public Class Path
     Private _id As Integer
@@ -10,7 +10,7 @@ Public Class Path
     Public Sub New(ByRef br As BinaryReader)
         _id = br.ReadInt32
         Dim len = br.ReadInt32
-        _path = ConvertFromBig5(br.ReadBytes(len))
+        _path = ConvertFromGB2312(br.ReadBytes(len))
     End Sub
 
     Public Sub New()
@@ -19,7 +19,7 @@ Public Class Path
 
     Public Sub Save(ByRef bw As BinaryWriter)
         bw.Write(_id)
-        Dim encpath() As Byte = ConvertToBig5(_path)
+        Dim encpath() As Byte = ConvertToGB2312(_path)
         ' This is the length of the encoded bytes, which can differ from the string's character
         ' count.
         bw.Write(encpath.Count)

@@ -1004,7 +1004,7 @@ Public Class Task
         LevelMax = br.ReadInt32()
 
         ' This 4-byte value is read only to move the stream forward and is not kept.
-        Dim something46 = br.ReadInt32
+        br.ReadInt32()
         '5 bytes after this
         For i = 1 To 5
             UnknownByte.Add(br.ReadByte)
@@ -1281,23 +1281,23 @@ Public Class Task
         ' consumed here, or RewardFailure starts at the wrong offset.
         If (ID >= 12953 And ID <= 12959) Then
             If ID = 12957 Then
-                DebugWeirdInfo = ConvertFromBig5(br.ReadBytes(123))
+                DebugWeirdInfo = ConvertFromGB2312(br.ReadBytes(123))
             Else
-                DebugWeirdInfo = ConvertFromBig5(br.ReadBytes(122))
+                DebugWeirdInfo = ConvertFromGB2312(br.ReadBytes(122))
             End If
         End If
         If ID = 13172 Then
-            DebugWeirdInfo = ConvertFromBig5(br.ReadBytes(123))
+            DebugWeirdInfo = ConvertFromGB2312(br.ReadBytes(123))
         End If
         If ID = 14545 Then
-            DebugWeirdInfo = ConvertFromBig5(br.ReadBytes(123))
+            DebugWeirdInfo = ConvertFromGB2312(br.ReadBytes(123))
         End If
         RewardFailure = New Reward(br, ver)
 
         ' Record 13025 carries 115 extra bytes after the failure reward, and they must be skipped
         ' before the fixed 104-byte block.
         If ID = 13025 Then
-            DebugWeirdInfo = ConvertFromBig5(br.ReadBytes(115))
+            DebugWeirdInfo = ConvertFromGB2312(br.ReadBytes(115))
         End If
 
         ' These 104 bytes are read and dropped. They are not appended to UnknownByte, so they are
