@@ -97,7 +97,7 @@ Class AddedAttribute
             ' Recorded before writing so Position reports where this record now starts.
             _position = .BaseStream.Position
             .Write(ID)
-            Common.WriteString(CType(ElementFile.BinaryWriter, BinaryWriter), 32, Name)
+            Common.WriteString(ElementFile.BinaryWriter, 32, Name)
             .Write(Type)
             ' The count written always comes from GetValueCount, not from any value read in.
             .Write(GetValueCount())

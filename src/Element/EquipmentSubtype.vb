@@ -54,7 +54,7 @@ Class EquipmentSubtype
             ' Recorded before writing so Position reports where this record now starts.
             _position = .BaseStream.Position
             .Write(ID)
-            Common.WriteString(CType(ElementFile.BinaryWriter, BinaryWriter), 32, Name)
+            Common.WriteString(ElementFile.BinaryWriter, 32, Name)
         End With
     End Sub
 

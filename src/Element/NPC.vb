@@ -359,7 +359,7 @@ Class NPC
             ' The version 123 tail is six integers read from the file, then one more slot.
             If Me.Version >= 123 Then
                 'Version 1.23 Adds 7 new integers
-                For Loop1 = 1 To 6
+                For i = 1 To 6
                     Me.UnknownIntegers.Add(.ReadInt32())
                 Next
                 If Me.Version >= 130 Then

@@ -693,13 +693,13 @@ Class MonsterType
         _ListType = ListType.MonsterType
     End Sub
     Friend Overrides Function Clone() As Element
-        Dim NewElmement As New MonsterType(ElementFile)
-        NewElmement.ID = ID
-        NewElmement.Name = Name
+        Dim NewElement As New MonsterType(ElementFile)
+        NewElement.ID = ID
+        NewElement.Name = Name
 
-        ElementList.Add(NewElmement)
+        ElementList.Add(NewElement)
 
-        Return NewElmement
+        Return NewElement
     End Function
     Friend Overrides Function CanDelete() As Boolean
         Return True
