@@ -87,8 +87,7 @@ Partial Public Class frmGShop
     ''' </summary>
     Public Sub Save(ByVal filename As String)
         Dim newShop As New GShopFile
-        Dim tag As GShopFile = DirectCast(Me.Tag, GShopFile)
-        newShop.header = tag.header
+        newShop.header = DirectCast(Me.Tag, GShopFile).header
 
         Dim ID As Integer = 0
         Dim order As Integer = 0
