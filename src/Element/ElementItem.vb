@@ -648,7 +648,6 @@ Namespace Element
         Private _UnknownInteger2() As Integer
         Private _Pet() As Double
         Private _UnknownVer137() As Integer
-        Private _Unknown As Integer
 
         '* Constructors
         Sub New(ByRef ElementFile As ElementFile)

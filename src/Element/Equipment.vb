@@ -714,9 +714,6 @@ Class Equipment
         End Set
     End Property
 
-    Private _DropPathID As Integer
-    Private _IconPathID As Integer
-
     Private _Title As String
     <Description("Extra text that is shown in this gear's description.")> _
     <Category("Equipment Information")> _
