@@ -22,7 +22,6 @@ Public Class Task
     ''' not added.
     ''' </summary>
     Private UnknownByte As New List(Of Byte)
-    Private UnknownInt As New List(Of Integer)
     '4 bytes (00 x4)
     'Int: Type (default to 0 for normal quest)
     Public Property Type As Integer
