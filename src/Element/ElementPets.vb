@@ -979,13 +979,13 @@ Namespace Element
         Inherits Element
 
         ''' <summary>
-        ''' One entry of the table: the value held in f and its rank.
+        ''' One entry of the table: the skill ID and its rank.
         ''' </summary>
         Public Class Skill
 
             Private _Skill As Integer
 
-            Public Property f() As Integer
+            Public Property SkillID() As Integer
                 Get
                     Return _Skill
                 End Get
@@ -1006,8 +1006,8 @@ Namespace Element
             End Property
 
             Public Overrides Function ToString() As String
-                ' For f = 5 and Rank = 2 this gives "5 (Rank 2)".
-                Return f & " (Rank " & Rank & ")"
+                ' For SkillID = 5 and Rank = 2 this gives "5 (Rank 2)".
+                Return SkillID & " (Rank " & Rank & ")"
             End Function
         End Class
 
@@ -1095,7 +1095,7 @@ Namespace Element
             ReDim NewElement.Skills(11)
             For i = 1 To 12
                 Dim NewSkill As New Skill
-                NewSkill.f = Skills(i - 1).f
+                NewSkill.SkillID = Skills(i - 1).SkillID
                 NewSkill.Rank = Skills(i - 1).Rank
                 NewElement.Skills(i - 1) = NewSkill
             Next
@@ -1106,7 +1106,7 @@ Namespace Element
                 ReDim Preserve NewElement.Skills(13)
                 For i = 13 To 14
                     Dim ExtraSkill As New Skill
-                    ExtraSkill.f = Skills(i - 1).f
+                    ExtraSkill.SkillID = Skills(i - 1).SkillID
                     ExtraSkill.Rank = Skills(i - 1).Rank
                     NewElement.Skills(i - 1) = ExtraSkill
                 Next
@@ -1151,8 +1151,8 @@ Namespace Element
             ReDim Skills(11)
             For i = 1 To 12
                 Dim NewSkill As New Skill
-                ' Each skill is a pair of 4-byte integers, f first, then Rank.
-                NewSkill.f() = BinaryReader.ReadInt32
+                ' Each skill is a pair of 4-byte integers, SkillID first, then Rank.
+                NewSkill.SkillID() = BinaryReader.ReadInt32
                 NewSkill.Rank() = BinaryReader.ReadInt32
                 Skills(i - 1) = NewSkill
             Next
@@ -1162,7 +1162,7 @@ Namespace Element
                 ReDim Preserve Skills(13)
                 For i = 1 To 2
                     Dim ExtraSkills As New Skill
-                    ExtraSkills.f = BinaryReader.ReadInt32
+                    ExtraSkills.SkillID = BinaryReader.ReadInt32
                     ExtraSkills.Rank = BinaryReader.ReadInt32
                     Skills(12 + i - 1) = ExtraSkills
                 Next
@@ -1182,9 +1182,9 @@ Namespace Element
             BinaryWriter.Write(LastLastFaction)
             BinaryWriter.Write(LastLastLastFaction)
 
-            ' Each skill is written as f then Rank, the order Read expects; 14 from version 123.
+            ' Each skill is written as SkillID then Rank, the order Read expects; 14 from version 123.
             For i = 1 To Skills.Length
-                BinaryWriter.Write(Skills(i - 1).f)
+                BinaryWriter.Write(Skills(i - 1).SkillID)
                 BinaryWriter.Write(Skills(i - 1).Rank)
             Next
 
