@@ -145,8 +145,7 @@ Public Class frmElement
         ' This only warns; the new value has already been applied and is kept.
         If Not pva Is Nothing AndAlso pva.Version > DirectCast(Me.Tag, ElementFile).Version Then
             ' This property is intended for a later version than the version being edited.
-            Dim message As String = "Incorrect version"
-            MsgBox(message)
+            MsgBox("Incorrect version")
         End If
 
         ' The list text follows the grid only for a single selection, and only for properties

@@ -13,7 +13,6 @@ Partial Public Class frmGShop
     ''' tooltip reports every ID as unknown.
     ''' </summary>
     Dim _Items As New Collection
-    Dim _LoadedElements As Boolean = False
 
     Public Sub New()
         MyBase.New()
@@ -35,7 +34,6 @@ Partial Public Class frmGShop
         If Me.Preferences.EnableGlobalElements = True Then
             If Not Me.Preferences.ElementFile Is Nothing Then
                 _Items = Me.Preferences.ElementFile.GetItemCollection(False)
-                _LoadedElements = True
             End If
         End If
 
@@ -184,9 +182,9 @@ Partial Public Class frmGShop
             ' ClearAllControls emptied this list, so it is refilled each time. Its order must
             ' match the top-level nodes because Category is used as the index.
             For Each node As TreeNode In lstItems.Nodes
-                Dim tag As JadeEdit.GShop.GShopCategory = _
+                Dim category As JadeEdit.GShop.GShopCategory = _
                     DirectCast(node.Tag, JadeEdit.GShop.GShopCategory)
-                cmbCategory.Items.Add(tag.Name)
+                cmbCategory.Items.Add(category.Name)
             Next
             ' Setting this fires cmbCategory_SelectedIndexChanged, which refills the subcategory
             ' list and selects entry 0. The subcategory must be set after this line or it would be
@@ -394,13 +392,13 @@ Partial Public Class frmGShop
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         If Not Me.lstItems.SelectedNode Is Nothing Then
             If Me.lstItems.SelectedNode.Tag.GetType Is GetType(JadeEdit.GShop.GShopItem) Then
-                Dim tag As New JadeEdit.GShop.GShopItem
+                Dim item As New JadeEdit.GShop.GShopItem
                 ' Save writes an item's Category and SubCategory as stored, so they name its place.
-                tag.Category = Me.lstItems.SelectedNode.Parent.Parent.Index
-                tag.SubCategory = Me.lstItems.SelectedNode.Parent.Index
+                item.Category = Me.lstItems.SelectedNode.Parent.Parent.Index
+                item.SubCategory = Me.lstItems.SelectedNode.Parent.Index
                 Dim NewItemNode As New TreeNode
-                NewItemNode.Tag = tag
-                NewItemNode.Text = tag.Name
+                NewItemNode.Tag = item
+                NewItemNode.Text = item.Name
                 ' The new blank item goes into the same subcategory as the selected item.
                 Me.lstItems.SelectedNode.Parent.Nodes.Add(NewItemNode)
                 Me.lstItems.SelectedNode = _
@@ -409,10 +407,10 @@ Partial Public Class frmGShop
                 Me.lstItems.Select()
                 Me.UnsavedChanges = True
             ElseIf Me.lstItems.SelectedNode.Tag.GetType Is GetType(JadeEdit.GShop.GShopItem) Then
-                Dim Tag As String = "NewSubcat"
+                Dim subcatName As String = "NewSubcat"
                 Dim NewsubcatNode As New TreeNode
-                NewsubcatNode.Tag = Tag
-                NewsubcatNode.Text = Tag
+                NewsubcatNode.Tag = subcatName
+                NewsubcatNode.Text = subcatName
                 Me.lstItems.SelectedNode.Nodes.Add(NewsubcatNode)
                 Me.lstItems.SelectedNode = _
                     Me.lstItems.SelectedNode.Nodes(Me.lstItems.SelectedNode.Nodes.Count - 1)
@@ -577,12 +575,12 @@ Partial Public Class frmGShop
     End Sub
 
     Private Sub NewItemToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewItemToolStripMenuItem.Click
-        Dim tag As New JadeEdit.GShop.GShopItem
-        tag.Category = Me.lstItems.SelectedNode.Parent.Index
-        tag.SubCategory = Me.lstItems.SelectedNode.Index
+        Dim item As New JadeEdit.GShop.GShopItem
+        item.Category = Me.lstItems.SelectedNode.Parent.Index
+        item.SubCategory = Me.lstItems.SelectedNode.Index
         Dim NewItemNode As New TreeNode
-        NewItemNode.Tag = tag
-        NewItemNode.Text = tag.Name
+        NewItemNode.Tag = item
+        NewItemNode.Text = item.Name
         ' Reached from the menu shown for a subcategory, so the item is added under that
         ' subcategory.
         Me.lstItems.SelectedNode.Nodes.Add(NewItemNode)
@@ -594,10 +592,10 @@ Partial Public Class frmGShop
     End Sub
 
     Private Sub NewCategoryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewCategoryToolStripMenuItem.Click
-        Dim Tag As String = "NewSubcat"
+        Dim subcatName As String = "NewSubcat"
         Dim NewsubcatNode As New TreeNode
-        NewsubcatNode.Tag = Tag
-        NewsubcatNode.Text = Tag
+        NewsubcatNode.Tag = subcatName
+        NewsubcatNode.Text = subcatName
         ' Adds a sibling of the selected subcategory, meaning a new subcategory in the same
         ' category. Duplicate names are not checked.
         Me.lstItems.SelectedNode.Parent.Nodes.Add(NewsubcatNode)

@@ -1161,10 +1161,10 @@ Namespace Element
                 ' skills just read. The extra pairs go into indices 12 and 13.
                 ReDim Preserve Skills(13)
                 For i = 1 To 2
-                    Dim ExtraSkills As New Skill
-                    ExtraSkills.SkillID = BinaryReader.ReadInt32
-                    ExtraSkills.Rank = BinaryReader.ReadInt32
-                    Skills(12 + i - 1) = ExtraSkills
+                    Dim ExtraSkill As New Skill
+                    ExtraSkill.SkillID = BinaryReader.ReadInt32
+                    ExtraSkill.Rank = BinaryReader.ReadInt32
+                    Skills(12 + i - 1) = ExtraSkill
                 Next
             End If
 
